@@ -9,10 +9,10 @@ Public Class cHardware
   ''' waiting for it to close.
   ''' </summary>
   Public Shared Sub ControlPanel_ScreenLight()
-    Process.Start("\windows\ctlpnl.exe", "cplMain.cpl,6,1")
+    System.Diagnostics.Process.Start("\windows\ctlpnl.exe", "cplMain.cpl,6,1")
   End Sub
   Public Shared Sub ControlPanel_Today()
-    Process.Start("\windows\ctlpnl.exe", "cplMain.cpl,13,1")
+    System.Diagnostics.Process.Start("\windows\ctlpnl.exe", "cplMain.cpl,13,1")
   End Sub
 
   ''' <summary>

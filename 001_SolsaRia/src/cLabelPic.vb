@@ -24,6 +24,24 @@ Public Class cLabelPic
   Private m_Image As Image
 
   ''' <summary>
+  ''' Makes room for four captions, empty until set, in the panel's font with no shadow.
+  ''' </summary>
+  Public Sub New()
+    MAXNUMTEXT = 4
+    ReDim m_WelnorelTextTop(MAXNUMTEXT - 1)
+    ReDim m_WelnorelText(MAXNUMTEXT - 1)
+    ReDim m_WelnorelFont(MAXNUMTEXT - 1)
+    ReDim m_WelnorelForeColor(MAXNUMTEXT - 1)
+    ReDim m_WelnorelBackColor(MAXNUMTEXT - 1)
+    ReDim m_WelnorelDropshadowPosition(MAXNUMTEXT - 1)
+    For i As Integer = 0 To MAXNUMTEXT - 1
+      m_WelnorelText(i) = ""
+      m_WelnorelFont(i) = Me.Font
+    Next
+    AddHandler Me.Paint, AddressOf Draw
+  End Sub
+
+  ''' <summary>
   ''' This is the default property, so panel(i) gets or sets the top y of caption i.
   ''' </summary>
   Default Public Property WelnorelTextTop(ByVal Index As Integer) As Integer

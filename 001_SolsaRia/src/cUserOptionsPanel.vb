@@ -11,6 +11,10 @@ Public Class cUserOptionsPanel
         DURATION
         COLOR
         TRUEFALSE
+        oTrueFalse = TRUEFALSE
+        oList = TEXTENUM
+        INTEGERLIST = TEXTENUM
+        MONOTONICINTEGER = NUMBER
     End Enum
 
     ''' <summary>

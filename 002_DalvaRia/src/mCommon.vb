@@ -36,6 +36,32 @@ Module mCommon
     End Enum
 
     ''' <summary>
+    ''' Codes from cHardware.Handle_KeyUp: 0 for no hardware key, 3 for the action key.
+    ''' </summary>
+    Public Enum HWKEY
+        NONE = 0
+        MENU = 3
+    End Enum
+
+    ''' <summary>
+    ''' The hardware buttons 1 to 5 that the table registers with cHardware.AddHardwareButton.
+    ''' </summary>
+    Public Enum Button
+        Down = 1
+        Up
+        Todo1
+        Todo2
+        Todo3
+    End Enum
+
+    ''' <summary>
+    ''' The tabs of fInfo, for g_ShowInfo: the best hands stand in the Stats tab.
+    ''' </summary>
+    Public Enum Info
+        BEST_HANDS = 0
+    End Enum
+
+    ''' <summary>
     ''' Every getter reloads from the registry and every setter saves at once, so the counts survive
     ''' restarts. Save stamps the current date and time, not the loaded ones.
     ''' </summary>
@@ -386,6 +412,16 @@ Module mCommon
             g_Players(p).ResetStats()
             g_Players(p).ResetBest()
         Next
+    End Sub
+
+    ''' <summary>
+    ''' Card graphics follow the screen: the doubled 44x64 deck (2) on a VGA screen, the 22x32 deck
+    ''' (1) otherwise. The text deck (0) stays as chosen.
+    ''' </summary>
+    Public Sub g_RefreshOptions(ByVal bVGA As Boolean)
+        If g_UserOptions.Deck <> 0 Then
+            g_UserOptions.Deck = IIf(bVGA, 2, 1)
+        End If
     End Sub
 
     Public Sub g_ShowOptions()
