@@ -678,13 +678,14 @@ Public Class cTable
                 Application.DoEvents()
                 m_AIState = AISTATE.THINKING
                 ' The turn delay is 1 ms when skipping folded play and 100 ms in fast mode.
-                ' Otherwise it is 650 ms per speed step, e.g. 1300 ms at speed 2.
+                ' Otherwise it is 650 ms per speed step, e.g. 1300 ms at speed 2, and 1 ms at speed 0,
+                ' since a timer needs at least 1 ms.
                 If IsAllAI() AndAlso g_UserOptions.FoldSkip Then
                     m_TimerAI.Interval = 1
                 ElseIf IsAllAI() AndAlso g_UserOptions.FoldSpeed Then
                     m_TimerAI.Interval = 100
                 Else
-                    m_TimerAI.Interval = 650 * g_UserOptions.Speed
+                    m_TimerAI.Interval = Math.Max(1, 650 * g_UserOptions.Speed)
                 End If
                 m_TimerAI.Enabled = True
             End If
