@@ -44,7 +44,7 @@ Public Class fPoker
         ' position toolbar
         m_CILToolbar = New cILToolbar
         ' The first argument is True only when the form is wider than 330 pixels.
-        m_CILToolbar.Init(Width > 330, 7)
+        m_CILToolbar.Init(Width > 330, 23)
         Controls.Add(m_CILToolbar)
 
         ' For any other first player name, the whole File menu goes away, so none of the Cheat

@@ -75,7 +75,7 @@ Public Class fSignIn
         g_RefreshOptions(Me.Width > 330)
 
         m_CILToolbar = New cILToolbar
-        m_CILToolbar.Init(Me.Width > 330, 5)
+        m_CILToolbar.Init(Me.Width > 330, 21)
         Me.Controls.Add(m_CILToolbar)
 
         UpdateList()
