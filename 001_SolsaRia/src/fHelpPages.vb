@@ -35,6 +35,12 @@ Public Class fHelpPages
         Select Case tro.Text
             Case "OK"
                 Me.Close()
+            Case "Prev"
+                If m_iCurPage > 0 Then m_iCurPage -= 1
+                WebBrowser1.DocumentText = m_sPagesArray(m_iCurPage)
+            Case "Next"
+                If m_iCurPage < m_iNumPages - 1 Then m_iCurPage += 1
+                WebBrowser1.DocumentText = m_sPagesArray(m_iCurPage)
         End Select
     End Sub
 End Class
