@@ -80,6 +80,8 @@ Module Helpers
     Class DialogAnswerer
         Implements IDisposable
         Public Answer As DialogResult
+        ''' <summary>Runs on each dialog before it is answered, as a user filling it in.</summary>
+        Public OnDialog As Action(Of Form)
         Public ReadOnly Seen As New List(Of String)
         Private WithEvents m_Timer As New Timer With {.Interval = 50}
 
@@ -99,6 +101,7 @@ Module Helpers
                         sText &= "|" & c.Text
                     Next
                     Seen.Add(f.GetType().Name & ":" & sText)
+                    If OnDialog IsNot Nothing Then OnDialog(f)
                     f.DialogResult = Answer
                 End If
             Next
@@ -111,8 +114,13 @@ Module Helpers
 
     ''' <summary>A fresh program state, as Main sets it up, with a new player signed in.</summary>
     Sub NewProgram(Optional ByVal sPlayer As String = "Tester")
+        ' Main sets the data folder before anything else.
+        GetType(mCommon).GetField("m_DataFolder", BindingFlags.Static Or BindingFlags.NonPublic).SetValue(Nothing, Environment.GetFolderPath(Environment.SpecialFolder.Personal))
         g_Init()
         g_ClearHOF()
+        ' Earlier tests may have saved options: start from the defaults.
+        g_UserOptions.ResetToDefaults()
+        g_UserOptions.ShowHints = False
         g_UserOptions.Deck = 0
         g_UserOptions.sSpeed = "Zippy"
         g_UserOptions.TableType = cUserOptions.eTABLETYPE.VEGAS
