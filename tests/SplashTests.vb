@@ -5,6 +5,9 @@ Imports DalvaRia
 Public Class SplashTests
     <Fact>
     Public Sub MainShowsTheSplashThenSignIn()
+        Dim saved As New cUserOptions
+        saved.ResetToDefaults()
+        saved.Save()
         OnUi(Sub()
             Dim seen As New List(Of String)
             Dim t As New Timer With {.Interval = 50}

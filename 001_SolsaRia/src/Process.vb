@@ -57,6 +57,7 @@ Public Class Process
     End Function
 
     Const WM_CLOSE As Integer = 16
+    Const PROCESS_TERMINATE As Integer = 1
 
     '/// Private constructor used internally while building list of running processes
     Private Sub New(ByVal id As IntPtr, ByVal procname As String)
@@ -172,8 +173,19 @@ Public Class Process
     End Property
 
 
+    ''' <summary>
+    ''' Ends the process. On failure LastError holds the error code and False is returned.
+    ''' </summary>
     Public Function Kill() As Boolean
-        Return False
+        Dim hProcess As IntPtr = OpenProcess(PROCESS_TERMINATE, False, handle.ToInt32)
+        If hProcess = IntPtr.Zero Then
+            nLastErrorCode = GetLastError()
+            Return False
+        End If
+        Dim bResult As Boolean = TerminateProcess(hProcess, 0)
+        If Not bResult Then nLastErrorCode = GetLastError()
+        CloseHandle(hProcess)
+        Return bResult
     End Function
 
     Public ReadOnly Property Name() As String

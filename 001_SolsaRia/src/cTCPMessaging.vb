@@ -137,7 +137,8 @@ Public Class cTCPMessaging
     End Function
 
     Public Shared Function GetPCIPAddress() As String
-        Dim ipe As IPHostEntry = Dns.GetHostEntry("192.168.0.100")
+        ' The PC's address is a setting, so that it can point at any machine.
+        Dim ipe As IPHostEntry = Dns.GetHostEntry(cRegistry.GetSetting("SolsaRia", "PCIPAddress", "192.168.0.100"))
         Return ipe.AddressList(0).ToString
     End Function
 End Class
