@@ -26,7 +26,10 @@ Module Helpers
     End Sub
 
     Function CallPrivate(ByVal o As Object, ByVal sName As String, ParamArray args() As Object) As Object
-        Return o.GetType().GetMethod(sName, ALL).Invoke(o, args)
+        ' Of several overloads, the one whose parameters take these arguments.
+        Dim m As MethodInfo = o.GetType().GetMethods(ALL).Single(Function(mi) mi.Name = sName AndAlso mi.GetParameters().Length = args.Length AndAlso
+            mi.GetParameters().Zip(args, Function(pi, a) a Is Nothing OrElse pi.ParameterType.IsInstanceOfType(a)).All(Function(b) b))
+        Return m.Invoke(o, args)
     End Function
 
     Private ReadOnly m_Work As New Concurrent.BlockingCollection(Of Action)

@@ -22,6 +22,10 @@ Public Class PersistenceTests
                  t.Start()
                  mCommon.Main()
                  t.Stop()
+                 ' Main leaves its last form to the end of the program.
+                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                     f.Dispose()
+                 Next
              End Sub)
         Return sFirst
     End Function
