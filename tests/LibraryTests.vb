@@ -3,10 +3,15 @@ Imports SolsaRia
 
 ''' <summary>The SolsaRia library as any caller uses it.</summary>
 Public Class LibraryTests
+    Implements IDisposable
     Private ReadOnly m_Dir As String = Path.Combine(Path.GetTempPath(), "solsaria-" & Guid.NewGuid().ToString("N"))
 
     Public Sub New()
         Directory.CreateDirectory(m_Dir)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Directory.Delete(m_Dir, True)
     End Sub
 
     <Fact>
