@@ -139,4 +139,41 @@ Public Class TableRulesTests
         damaged.FromString("4|5|0|Three 5s|Bob|50")
         Assert.StartsWith("Best hand: Three 5s (Bob)" & vbCrLf & "Best pot: 50 (", damaged.GetText())
     End Sub
+    <Fact>
+    Public Sub TheComputersBetsStayWithinTheirBounds()
+        OnUi(Sub()
+                 Using f As New fPoker
+                     Dim t As cTable = TableWithATie(f)
+                     Dim hands() As cHand = CType(Field(t, "m_Hands"), cHand())
+                     Dim bets() As Integer = CType(Field(t, "m_Bets"), Integer())
+                     For p As Integer = 2 To 6
+                         hands(p).Folded = False
+                     Next
+                     Dim AiTurn = Function(iPlayer As Integer, iCurBet As Integer, iRaises As Integer) As Integer
+                                      Array.Clear(bets, 0, bets.Length)
+                                      SetField(t, "m_CurBet", iCurBet)
+                                      bets(0) = iCurBet
+                                      SetField(t, "m_NumRaises", iRaises)
+                                      SetField(t, "m_CurPlayer", iPlayer)
+                                      SetField(t, "m_AIState", 0)
+                                      CallPrivate(t, "m_TimerAI_Tick", Nothing, EventArgs.Empty)
+                                      CType(Field(t, "m_TimerAI"), Timer).Enabled = False
+                                      Return bets(iPlayer)
+                                  End Function
+                     ' Whatever the computer chooses: a fold (-1), or at most four antes over the call;
+                     ' after three raises no more than the call; and with nothing owed never a fold.
+                     For i As Integer = 1 To 20
+                         hands(1).Folded = False
+                         Dim iBet As Integer = AiTurn(1, 2, 0)
+                         Assert.True(iBet = -1 OrElse (iBet >= 2 AndAlso iBet <= 2 + 4 * g_cPokerGame.Ante), iBet.ToString)
+                         Assert.Equal(iBet = -1, hands(1).Folded)
+                         hands(1).Folded = False
+                         Assert.Contains(AiTurn(1, 2, 3), {-1, 2})
+                         hands(1).Folded = False
+                         Assert.InRange(AiTurn(1, 0, 0), 0, 4 * g_cPokerGame.Ante)
+                         Assert.False(hands(1).Folded)
+                     Next
+                 End Using
+             End Sub)
+    End Sub
 End Class
