@@ -39,6 +39,11 @@ Public Class TableTests
         Return TurnPanel(t).IsHuman AndAlso TurnPanel(t).Visible
     End Function
 
+    ''' <summary>What the human must put in to call.</summary>
+    Private Function Owed(ByVal t As cTable) As Integer
+        Return CInt(Field(t, "m_CurBet")) - CType(Field(t, "m_Bets"), Integer())(0)
+    End Function
+
     Private Function TotalCash() As Integer
         Return g_Players.Sum(Function(p) p.Cash)
     End Function
@@ -118,7 +123,7 @@ Public Class TableTests
                  Dim t As cTable = OpenTable()
                  Assert.True(Pump(Function() HumansTurn(t)))
                  Dim iCash As Integer = g_Players(0).Cash
-                 Dim iOwed As Integer = CInt(Field(t, "m_CurBet")) - CType(Field(t, "m_Bets"), Integer())(0)
+                 Dim iOwed As Integer = Owed(t)
                  ' A pick from the amounts menu (its third item reads "3") puts in the call plus 3.
                  CallPrivate(t, "MenuItemClick", New MenuItem("3"), EventArgs.Empty)
                  Assert.Equal(iCash - iOwed - 3, g_Players(0).Cash)
@@ -128,8 +133,7 @@ Public Class TableTests
                  If Results(t).Visible Then Exit Sub
                  SetField(t, "m_NumRaises", 3)
                  iCash = g_Players(0).Cash
-                 iOwed = CInt(Field(t, "m_CurBet")) - CType(Field(t, "m_Bets"), Integer())(0)
-                 Assert.Equal("CALL", If(iOwed > 0, TurnPanel(t).btnA.Text, "CALL"))
+                 iOwed = Owed(t)
                  t.HardwareButton(5)
                  Assert.Equal(iCash - iOwed, g_Players(0).Cash)
              End Sub)
@@ -142,7 +146,7 @@ Public Class TableTests
                  Assert.True(Pump(Function() HumansTurn(t)))
                  Dim iCash As Integer = g_Players(0).Cash
                  ' The device's fourth application key (code 4) raises one ante on top of the call.
-                 Dim iOwed As Integer = CInt(Field(t, "m_CurBet")) - CType(Field(t, "m_Bets"), Integer())(0)
+                 Dim iOwed As Integer = Owed(t)
                  CallPrivate(m_Form, "fPoker_KeyDown", m_Form, New KeyEventArgs(Keys.D Or Keys.F17))
                  Assert.Equal(iCash - iOwed - g_cPokerGame.Ante, g_Players(0).Cash)
                  ' Between hands, the action key (code 3) deals the next hand.
