@@ -232,4 +232,21 @@ Public Class SignInTests
                  End Using
              End Sub)
     End Sub
+    <Fact>
+    Public Sub TheMainMenuToolbarOpensInfoAndOptionsGoesBackToSignInAndQuits()
+        OnUi(Sub()
+                 Using f As New fMain
+                     f.Show()
+                     Using d As New DialogAnswerer(DialogResult.OK)
+                         CallPrivate(f, "m_CILToolbar_UserClick", cILToolbar.USERCLICKENUM.INFO)
+                         CallPrivate(f, "m_CILToolbar_UserClick", cILToolbar.USERCLICKENUM.OPTIONS)
+                         Assert.Equal({"fInfo", "fUserOptions"}, d.Seen.Select(Function(s) s.Split(":"c)(0)).ToArray())
+                     End Using
+                     CallPrivate(f, "m_CILToolbar_UserClick", cILToolbar.USERCLICKENUM.SIGNIN)
+                     Assert.Equal(GAMESTATE.SIGNIN, g_State)
+                     CallPrivate(f, "m_CILToolbar_UserClick", cILToolbar.USERCLICKENUM.QUIT)
+                     Assert.Equal(GAMESTATE.CLOSE, g_State)
+                 End Using
+             End Sub)
+    End Sub
 End Class
