@@ -102,12 +102,15 @@ Public Class SignInTests
         OnUi(Sub()
                  Using f As New fSignIn
                      f.Show()
-                     Using d As New DialogAnswerer(DialogResult.OK)
+                     Dim sPages() As String = Nothing
+                     Using d As New DialogAnswerer(DialogResult.OK) With {.OnDialog = Sub(dlg) If TypeOf dlg Is fHelpPages Then sPages = CType(Field(dlg, "m_sPagesArray"), String())}
                          CallPrivate(f, "m_CILToolbar_UserClick", cILToolbar.USERCLICKENUM.INFO)
                          CallPrivate(f, "m_CILToolbar_UserClick", cILToolbar.USERCLICKENUM.OPTIONS)
                          Assert.StartsWith("fHelpPages:Sign-In Help", d.Seen(0))
                          Assert.StartsWith("fUserOptions:Options", d.Seen(1))
                      End Using
+                     Assert.Equal({DalvaRia.My.Resources.SignInHelpHTML}, sPages)
+                     Assert.Contains("Sign-In", sPages(0))
                      CallPrivate(f, "m_CILToolbar_UserClick", cILToolbar.USERCLICKENUM.QUIT)
                      Assert.Equal(GAMESTATE.CLOSE, g_State)
                  End Using
@@ -237,7 +240,8 @@ Public Class SignInTests
         OnUi(Sub()
                  Using f As New fMain
                      f.Show()
-                     Using d As New DialogAnswerer(DialogResult.OK)
+                     Dim sPages() As String = Nothing
+                     Using d As New DialogAnswerer(DialogResult.OK) With {.OnDialog = Sub(dlg) If TypeOf dlg Is fHelpPages Then sPages = CType(Field(dlg, "m_sPagesArray"), String())}
                          CallPrivate(f, "m_CILToolbar_UserClick", cILToolbar.USERCLICKENUM.INFO)
                          CallPrivate(f, "m_CILToolbar_UserClick", cILToolbar.USERCLICKENUM.OPTIONS)
                          Assert.Equal({"fInfo", "fUserOptions"}, d.Seen.Select(Function(s) s.Split(":"c)(0)).ToArray())
