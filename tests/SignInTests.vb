@@ -235,13 +235,13 @@ Public Class SignInTests
                  End Using
              End Sub)
     End Sub
+
     <Fact>
     Public Sub TheMainMenuToolbarOpensInfoAndOptionsGoesBackToSignInAndQuits()
         OnUi(Sub()
                  Using f As New fMain
                      f.Show()
-                     Dim sPages() As String = Nothing
-                     Using d As New DialogAnswerer(DialogResult.OK) With {.OnDialog = Sub(dlg) If TypeOf dlg Is fHelpPages Then sPages = CType(Field(dlg, "m_sPagesArray"), String())}
+                     Using d As New DialogAnswerer(DialogResult.OK)
                          CallPrivate(f, "m_CILToolbar_UserClick", cILToolbar.USERCLICKENUM.INFO)
                          CallPrivate(f, "m_CILToolbar_UserClick", cILToolbar.USERCLICKENUM.OPTIONS)
                          Assert.Equal({"fInfo", "fUserOptions"}, d.Seen.Select(Function(s) s.Split(":"c)(0)).ToArray())
