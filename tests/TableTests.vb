@@ -94,7 +94,7 @@ Public Class TableTests
                  Assert.True(hands.Where(Function(h) Not h.Folded).All(Function(h) h.CardsDealt = 7))
                  Dim lbl As Label = Results(t).Label1
                  Assert.Matches("wins|tie", lbl.Text)
-                 Assert.Equal(7, g_Players(0).HandsDealt + 6)
+                 Assert.Equal(1, g_Players(0).HandsDealt)
              End Sub)
     End Sub
 
@@ -146,6 +146,7 @@ Public Class TableTests
                  Assert.True(Pump(Function() HumansTurn(t)))
                  Dim iCash As Integer = g_Players(0).Cash
                  ' The device's fourth application key (code 4) raises one ante on top of the call.
+                 SetField(t, "m_NumRaises", 0)
                  Dim iOwed As Integer = Owed(t)
                  CallPrivate(m_Form, "fPoker_KeyDown", m_Form, New KeyEventArgs(Keys.D Or Keys.F17))
                  Assert.Equal(iCash - iOwed - g_cPokerGame.Ante, g_Players(0).Cash)
