@@ -1,7 +1,6 @@
 ' Stand-in for the Compact Framework's Microsoft.WindowsCE.Forms library (InputPanel, HardwareButton,
 ' HardwareKeys), which exists only on Windows CE devices. This machine has no soft keyboard and no
 ' hardware application buttons: the stand-in only keeps the values the callers set.
-Imports System.Windows.Forms
 
 ''' <summary>The device's soft input panel (SIP); here only its Enabled flag is kept.</summary>
 Public Class InputPanel

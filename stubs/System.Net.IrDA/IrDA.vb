@@ -2,7 +2,6 @@
 ' need an infrared port. Each IrDA service name is carried over TCP on the loopback address 127.0.0.1,
 ' on a port derived from the name, so that a client and a listener with the same service name meet.
 ' Discovery lists the services listening in this process as the devices in range.
-Imports System.Net
 
 ''' <summary>A device in range, as discovery reports it.</summary>
 Public Class IrDADeviceInfo
