@@ -51,6 +51,17 @@ Public Class PokerRulesTests
     End Sub
 
     <Fact>
+    Public Sub HighCardsAndFlushesGoToTheHigherCards()
+        ' Ace high against ace high, seven cards each: the king beats the queen.
+        Dim hands() As cHand = {MakeHand(0, "AS", "QH", "JC", "9D", "8S", "6C", "3D"),
+                                MakeHand(1, "AC", "KD", "9H", "7S", "5C", "4D", "2C")}
+        Assert.Equal(1, cPoker.FindBestHands(hands, False).BestHands(0).iPlayer)
+        hands = {MakeHand(0, "AS", "QS", "JS", "9S", "8S", "6C", "3D"),
+                 MakeHand(1, "AH", "KH", "9H", "7H", "5H", "4D", "2C")}
+        Assert.Equal(1, cPoker.FindBestHands(hands, False).BestHands(0).iPlayer)
+    End Sub
+
+    <Fact>
     Public Sub ShowingHandsCountOnlyUpCards()
         ' In 7-card stud the first two cards are down: the aces below are hidden.
         Dim h As cHand = MakeHand(0, "AS", "AH", "9C", "4D")

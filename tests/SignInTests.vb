@@ -141,7 +141,7 @@ Public Class SignInTests
     End Sub
 
     <Fact>
-    Public Sub NewGameFromTheMainMenuResetsWithTheChosenStartMoney()
+    Public Sub NewGameFromTheMainMenuResetsWithTheChosenStartMoneyAndPlayers()
         g_Players(0).Cash = 50
         g_Players(0).HandsDealt = 9
         OnUi(Sub()
@@ -154,6 +154,7 @@ Public Class SignInTests
                      Dim chooser As Action(Of Form) = Sub(dlg)
                                                           If TypeOf dlg Is fNewGame Then
                                                               CType(dlg, fNewGame).CUserOptionsNewGame.Controls.OfType(Of ComboBox).Single().SelectedItem = "2000"
+                                                              CType(dlg, fNewGame).CUserOptionsNewGame.Controls.OfType(Of NumericUpDown).Single().Value = 4
                                                           End If
                                                       End Sub
                      Using d As New DialogAnswerer(DialogResult.Yes) With {.OnDialog = chooser}
@@ -166,6 +167,15 @@ Public Class SignInTests
         Assert.Equal(0, g_Players(0).HandsDealt)
         Assert.Equal(GAMESTATE.PLAYING, g_State)
         Assert.Equal("2000", cRegistry.GetSetting("DalvaRia", "StartMoney", ""))
+        Assert.Equal("4", cRegistry.GetSetting("DalvaRia", "NumPlayers", ""))
+        ' The table that mCommon opens next seats four.
+        OnUi(Sub()
+                 Using f As New fPoker
+                     f.Show()
+                     Assert.Equal(4, CType(Field(f.CTable1, "m_Hands"), cHand()).Length)
+                     f.CTable1.AbortGame()
+                 End Using
+             End Sub)
     End Sub
 
     <Fact>

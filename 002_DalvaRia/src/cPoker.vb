@@ -143,10 +143,11 @@ Public Class cPoker
           End If
         End If
       Next
-      ' ArrayList.Sort is ascending, so hranks(0) gets the lowest counted rank and only the five
-      ' lowest are kept. Wilds count as 14. Under SUIT criteria a wild of another suit is left
+      ' Sorted highest first, so hranks(0) gets the highest counted rank and the five highest are
+      ' kept. Wilds count as 14. Under SUIT criteria a wild of another suit is left
       ' out, since the suit test runs first.
       sRanks.Sort()
+      sRanks.Reverse()
       Dim r As Integer
       For r = 0 To hranks.Length - 1
         If sRanks.Count > r Then

@@ -11,6 +11,7 @@ Public Class fNewGame
         If m_dr = Windows.Forms.DialogResult.OK Then
             ' Val yields 0 when the text is not a number.
             g_UserOptions.StartMoney = Val(CUserOptionsNewGame.GetValueString("Start Money"))
+            g_UserOptions.NumPlayers = CUserOptionsNewGame.GetValueInt("Number of Players")
             g_UserOptions.Save()
         End If
         ' Set here so the caller sees Cancel or OK whichever way the form closed.
