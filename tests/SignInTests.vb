@@ -263,4 +263,18 @@ Public Class SignInTests
                  End Using
              End Sub)
     End Sub
+
+    <Fact>
+    Public Sub TheMainMenuToolbarLiesBelowTheFormsControls()
+        OnUi(Sub()
+                 Using f As New fMain
+                     f.Show()
+                     Dim tb As cILToolbar = CType(Field(f, "m_CILToolbar"), cILToolbar)
+                     Assert.Equal(DockStyle.Bottom, tb.Dock)
+                     For Each c As Control In f.Controls
+                         If c IsNot tb Then Assert.False(c.Bounds.IntersectsWith(tb.Bounds), c.Name & " lies under the toolbar")
+                     Next
+                 End Using
+             End Sub)
+    End Sub
 End Class

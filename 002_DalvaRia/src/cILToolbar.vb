@@ -35,6 +35,8 @@ Public Class cILToolbar
 	''' </summary>
 	Sub Init(ByVal b32 As Boolean, Optional ByVal iFlags As Integer = BUTTONFLAGS.ALL)
 		m_ImageList = New ImageList
+		' Below the form, as in the device's menu bar.
+		Me.Dock = DockStyle.Bottom
 		If b32 Then
 			m_ImageList.ImageSize = New Size(32, 32)
 			m_ImageList.Images.Add(My.Resources.W95MBX04)

@@ -23,6 +23,7 @@ Public Class fMain
         m_CILToolbar = New cILToolbar
         m_CILToolbar.Init((Me.Width > 330), 61)
         Controls.Add(m_CILToolbar)
+        ClientSize = New Size(ClientSize.Width, ClientSize.Height + m_CILToolbar.Height)
         ' Final start-up steps...
         UpdateDisplay()
 

@@ -46,6 +46,7 @@ Public Class fPoker
         ' The first argument is True only when the form is wider than 330 pixels.
         m_CILToolbar.Init(Width > 330, 23)
         Controls.Add(m_CILToolbar)
+        ClientSize = New Size(ClientSize.Width, ClientSize.Height + m_CILToolbar.Height)
 
         ' For any other first player name, the whole File menu goes away, so none of the Cheat
         ' handlers below can be reached.

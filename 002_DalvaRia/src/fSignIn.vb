@@ -77,6 +77,7 @@ Public Class fSignIn
         m_CILToolbar = New cILToolbar
         m_CILToolbar.Init(Me.Width > 330, 21)
         Me.Controls.Add(m_CILToolbar)
+        Me.ClientSize = New Size(Me.ClientSize.Width, Me.ClientSize.Height + m_CILToolbar.Height)
 
         UpdateList()
 
