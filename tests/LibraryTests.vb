@@ -26,7 +26,8 @@ Public Class LibraryTests
                  AddHandler tcp.MessageReceived, Sub(s) sGot = s
                  tcp.Init("127.0.0.1", 13021)
                  Assert.True(tcp.SendMessage("Hello", "127.0.0.1"))
-                 Assert.True(Pump(Function() sGot IsNot Nothing, 5000))
+                 ' cTCPMessaging looks once a second: the wait is Pump's usual one, for a busy machine.
+                 Assert.True(Pump(Function() sGot IsNot Nothing))
                  Assert.Equal("Hello", sGot)
                  tcp.Close()
                  ' Nothing listens now: the send fails and says why.
@@ -64,9 +65,10 @@ Public Class LibraryTests
                  receiver.StartReceiverThread("sync")
                  Assert.True(Pump(Function() sender.AvailableList IsNot Nothing, 5000))
                  Using d As New DialogAnswerer(DialogResult.OK)
-                     Assert.Equal("OK", sender.SendCommand("Deal", "sync"))
+                     ' Letters of two UTF-8 bytes each: the length prefix counts bytes.
+                     Assert.Equal("OK", sender.SendCommand("Deal: Grüße über IrDA", "sync"))
                      Assert.True(Pump(Function() receiver.IsSynced, 5000))
-                     Assert.Contains(d.Seen, Function(x) x.Contains("Deal"))
+                     Assert.Contains(d.Seen, Function(x) x.Contains("Deal: Grüße über IrDA"))
                  End Using
                  CType(Field(receiver, "m_th"), Threading.Thread).Abort()
                  CType(Field(receiver, "m_irListen"), System.Net.Sockets.IrDAListener).Stop()
@@ -106,6 +108,11 @@ Public Class LibraryTests
                  Dim sb As New cSleepProgressBar
                  Dim bSleep As Boolean = False
                  AddHandler sb.SleepRequest, Sub() bSleep = True
+                 ' The colour follows the time from the start.
+                 sb.StartTimer(120)
+                 Assert.Equal(Color.FromArgb(255, 128, 128), sb.BackColor)
+                 sb.StartTimer(300)
+                 Assert.Equal(Color.Yellow, sb.BackColor)
                  sb.StartTimer(600)
                  Assert.True(sb.IsActive)
                  Assert.Equal(10, sb.Value)
@@ -131,6 +138,9 @@ Public Class LibraryTests
         File.WriteAllText(Path.Combine(m_Dir, "A", "small.txt"), New String("x"c, 100))
         File.WriteAllText(Path.Combine(m_Dir, "A", "B", "big.txt"), New String("x"c, 1500))
         File.WriteAllText(Path.Combine(m_Dir, "A", "B", "mid.txt"), New String("x"c, 700))
+        ' Two folders of the same name and size in different branches.
+        Directory.CreateDirectory(Path.Combine(m_Dir, "A", "B", "X", "Temp"))
+        Directory.CreateDirectory(Path.Combine(m_Dir, "A", "B", "Y", "Temp"))
         Assert.Equal("\Windows\System", ucFolderTree.RemoveParenthesis("\\Windows (1,024)\System (512)"))
         OnUi(Sub()
                  Dim ft As New ucFolderTree
@@ -151,6 +161,7 @@ Public Class LibraryTests
                  Dim tv2 As New TreeView With {.PathSeparator = "\"}
                  Assert.True(CBool(CallPrivate(ft, "LoadTreeXML", tv2, sXml)))
                  Assert.Equal("B (2,200)", tv2.Nodes(0).Nodes(0).Nodes(0).Text)
+                 Assert.Equal({"Temp (0)", "Temp (0)"}, tv2.Nodes(0).Nodes(0).Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Nodes(0).Text).ToArray())
              End Sub)
     End Sub
 

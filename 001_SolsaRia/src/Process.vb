@@ -108,6 +108,7 @@ Public Class Process
             formHandle = Process.FindWindow(IntPtr.Zero, topFormName)
             nTimeOut = nTimeOut + 1
         End While
+        Return formHandle.ToInt32 = 0
     End Function
 
 

@@ -75,14 +75,14 @@ Public Class cIrDA
       Return "Failed"
     End Try
 
-    Dim iLen As Int32 = Len(sCommand)
+    Dim iLen As Int32 = Encoding.UTF8.GetByteCount(sCommand)
     If Not SendDWord(strm, iLen) Then Return "Failed"
 
     ' A Dim bound of 4096 gives 4097 bytes: up to 4096 encoded bytes plus the zero written after
     ' them.
     Dim b(4096) As Byte
     Dim enc As UTF8Encoding = New UTF8Encoding
-    enc.GetBytes(sCommand, 0, iLen, b, 0)
+    enc.GetBytes(sCommand, 0, Len(sCommand), b, 0)
     ' The trailing zero is sent but is not counted in the length prefix, and the receiver reads
     ' only the prefixed count.
     b(iLen) = 0

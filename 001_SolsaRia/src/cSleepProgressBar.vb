@@ -66,7 +66,6 @@ Public Class cSleepProgressBar
     Private Sub UpdateBar()
         Dim iTimeRemaining As Integer
         iTimeRemaining = CInt(Me.m_SleepTimerTime / 60)
-        If (Me.Value = iTimeRemaining) Then Return
         Me.Value = iTimeRemaining
         If (Me.Value <= 2) Then
             Me.BackColor = System.Drawing.Color.FromArgb(255, 128, 128)

@@ -93,6 +93,7 @@ Public Class ucFolderTree
     ''' 
     Public Sub FillTree(Optional ByVal sCurDir As String = "\", Optional ByVal bLoadXML As Boolean = False)
         Cursor.Current = Cursors.WaitCursor
+        m_SelectedNode = Nothing
         lblLoading.Visible = True
         TreeView1.Visible = False
         ListView1.Visible = False
@@ -337,9 +338,9 @@ Public Class ucFolderTree
                 Else
                     For i As Integer = 2 To arrParts.Length - 1
                         Dim sNodeText As String = Path.GetFileName(arrParts(i))
-                        ' nodes(i) holds the last node added at depth i, and a sibling is reused
-                        ' only when its text matches.
-                        If Not nodes(i) Is Nothing AndAlso nodes(i).Text = sNodeText Then
+                        ' nodes(i) holds the last node added at depth i, and it is reused only
+                        ' when its text matches and it hangs under nodes(i - 1).
+                        If Not nodes(i) Is Nothing AndAlso nodes(i).Text = sNodeText AndAlso nodes(i).Parent Is nodes(i - 1) Then
                             'nodes(i) is correct
                         Else
                             nodes(i) = nodes(i - 1).Nodes.Add(Path.GetFileName(arrParts(i)))

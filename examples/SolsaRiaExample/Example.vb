@@ -1,8 +1,8 @@
 Imports SolsaRia
 
 ''' <summary>
-''' A short caller of the SolsaRia library: its progress bars, sleep timer, captioned text box, folder
-''' list, dialogs, a TCP message to itself over 127.0.0.1 and an IrDA command to its own receiver.
+''' A short caller of the SolsaRia library: its progress bars, sleep timer, captioned text box,
+''' dialogs, a TCP message to itself over 127.0.0.1 and an IrDA command to its own receiver.
 ''' </summary>
 Public Class Example
     Inherits Form
@@ -51,14 +51,6 @@ Public Class Example
         Controls.Add(tbc)
         tbc.Text = "Typed into the caption box"
         y += 40
-
-        Dim tree As New ucFolderTree With {.Bounds = New Rectangle(0, y, 240, 100)}
-        Controls.Add(tree)
-        tree.FileListVisible = True
-        tree.FillFileList(cFileSystem.AppFolder)
-        Dim lv As ListView = tree.Controls.OfType(Of ListView)().First()
-        lv.Visible = True
-        y += 104
 
         Dim btnFolder As New Button With {.Text = "Folder...", .Bounds = New Rectangle(0, y, 78, 22)}
         AddHandler btnFolder.Click, AddressOf PickFolder
