@@ -29,11 +29,21 @@ Public Class LibraryTests
                  ' cTCPMessaging looks once a second: the wait is Pump's usual one, for a busy machine.
                  Assert.True(Pump(Function() sGot IsNot Nothing))
                  Assert.Equal("Hello", sGot)
+                 ' A peer that sends and keeps the connection open: the read gives up, and says so,
+                 ' instead of holding the program (the peer lets go after 15 s in any case).
+                 Using d As New DialogAnswerer(DialogResult.OK), held As New Net.Sockets.TcpClient("127.0.0.1", 13021)
+                     held.GetStream().Write({72, 105}, 0, 2)
+                     Threading.Tasks.Task.Delay(15000).ContinueWith(Sub(x) held.Close())
+                     Assert.True(Pump(Function() d.Seen.Any(Function(s) s.Contains("IOException")), 10000))
+                 End Using
+                 Assert.Equal("Hello", sGot)
                  tcp.Close()
                  ' Nothing listens now: the send fails and says why.
                  Using d As New DialogAnswerer(DialogResult.OK)
                      Assert.False(tcp.SendMessage("Lost", "127.0.0.1"))
                      Assert.Contains(d.Seen, Function(s) s.Contains("SocketException"))
+                     Assert.False(tcp.SendMessage("Lost", "not.an.address"))
+                     Assert.Contains(d.Seen, Function(s) s.Contains("FormatException"))
                  End Using
              End Sub)
     End Sub
@@ -57,6 +67,11 @@ Public Class LibraryTests
         Do While n < 7
             n += s.Read(b, n, 7 - n)
         Loop
+        ' The sender closes its connection after each command.
+        s.ReadTimeout = 5000
+        Assert.Equal(0, s.Read(b, 0, 1))
+        ' A command longer than the receiver takes fails instead of throwing.
+        Assert.Equal("Failed", sender.SendCommand(New String("x"c, 5000), "raw"))
         raw.Stop()
         Assert.Equal({2, 0, 0, 0, AscW("H"c), AscW("i"c), 0}, b.Select(Function(x) CInt(x)).ToArray())
 
@@ -69,6 +84,18 @@ Public Class LibraryTests
                      Assert.Equal("OK", sender.SendCommand("Deal: Grüße über IrDA", "sync"))
                      Assert.True(Pump(Function() receiver.IsSynced, 5000))
                      Assert.Contains(d.Seen, Function(x) x.Contains("Deal: Grüße über IrDA"))
+                     ' A command that comes in two parts is shown whole.
+                     Dim split As New System.Net.Sockets.IrDAClient
+                     split.Connect("sync")
+                     Dim ss As Stream = split.GetStream()
+                     Dim bytes() As Byte = Text.Encoding.UTF8.GetBytes("Split over two reads")
+                     ss.Write(BitConverter.GetBytes(bytes.Length), 0, 4)
+                     ss.Write(bytes, 0, 5)
+                     Pump(Function() False, 500)
+                     ss.Write(bytes, 5, bytes.Length - 5)
+                     split.Close()
+                     Assert.True(Pump(Function() d.Seen.Any(Function(x) x.Contains("Split")), 5000))
+                     Assert.Contains(d.Seen, Function(x) x.Contains("Split over two reads"))
                  End Using
                  CType(Field(receiver, "m_th"), Threading.Thread).Abort()
                  CType(Field(receiver, "m_irListen"), System.Net.Sockets.IrDAListener).Stop()
@@ -142,8 +169,13 @@ Public Class LibraryTests
         Directory.CreateDirectory(Path.Combine(m_Dir, "A", "B", "X", "Temp"))
         Directory.CreateDirectory(Path.Combine(m_Dir, "A", "B", "Y", "Temp"))
         Assert.Equal("\Windows\System", ucFolderTree.RemoveParenthesis("\\Windows (1,024)\System (512)"))
+        ' Brackets in a folder's own name are kept.
+        Assert.Equal("\Docs (old)\Sub", ucFolderTree.RemoveParenthesis("\\Docs (old) (1,024)\Sub (5)"))
         OnUi(Sub()
                  Dim ft As New ucFolderTree
+                 Dim f As New Form
+                 f.Controls.Add(ft)
+                 f.Show()
                  ft.FillFileList(Path.Combine(m_Dir, "A", "B"))
                  Dim lv As ListView = CType(Field(ft, "ListView1"), ListView)
                  Assert.Equal({"big.txt", "mid.txt"}, lv.Items.Cast(Of ListViewItem).Select(Function(i) i.Text).ToArray())
@@ -162,6 +194,20 @@ Public Class LibraryTests
                  Assert.True(CBool(CallPrivate(ft, "LoadTreeXML", tv2, sXml)))
                  Assert.Equal("B (2,200)", tv2.Nodes(0).Nodes(0).Nodes(0).Text)
                  Assert.Equal({"Temp (0)", "Temp (0)"}, tv2.Nodes(0).Nodes(0).Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Nodes(0).Text).ToArray())
+                 ' A damaged cache fails to load, and the rescan's save then replaces it.
+                 File.WriteAllText(sXml, "damaged")
+                 Using d As New DialogAnswerer(DialogResult.OK)
+                     Assert.False(CBool(CallPrivate(ft, "LoadTreeXML", tv2, sXml)))
+                 End Using
+                 CallPrivate(ft, "SaveTreeXML", tv, sXml)
+                 Assert.True(CBool(CallPrivate(ft, "LoadTreeXML", tv2, sXml)))
+
+                 ' Once the tree is filled, the file list shows and hides at once.
+                 ft.FileListVisible = True
+                 Assert.True(lv.Visible)
+                 ft.FileListVisible = False
+                 Assert.False(lv.Visible)
+                 f.Dispose()
              End Sub)
     End Sub
 

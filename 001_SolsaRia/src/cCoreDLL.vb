@@ -14,7 +14,7 @@ Public Class cCoreDLL
     End Sub
 
     <DllImport("coredll", EntryPoint:="DevicePowerNotify")> _
-    Private Shared Function DevicePowerNotify(ByVal pvDevice As String, ByVal deviceState As PowerState, ByVal DeviceFlags As Int32) As Object
+    Private Shared Function DevicePowerNotify(ByVal pvDevice As String, ByVal deviceState As PowerState, ByVal DeviceFlags As Int32) As Int32
     End Function
 
     <DllImport("coredll", EntryPoint:="GetSystemPowerStatusEx")> _

@@ -54,8 +54,8 @@ Public Class cIrDA
   End Property
 
   ''' <summary>
-  ''' Reports connect and write socket errors as "Failed" instead of raising them, and returns "OK"
-  ''' otherwise.
+  ''' Reports connect and write errors, and commands over 4096 encoded bytes, as "Failed" instead of
+  ''' raising them, and returns "OK" otherwise.
   ''' </summary>
   Public Function SendCommand(ByVal sCommand As String, ByVal sConnect As String) As String
     If m_irClient Is Nothing Then
@@ -75,22 +75,33 @@ Public Class cIrDA
       Return "Failed"
     End Try
 
-    Dim iLen As Int32 = Encoding.UTF8.GetByteCount(sCommand)
-    If Not SendDWord(strm, iLen) Then Return "Failed"
-
-    ' A Dim bound of 4096 gives 4097 bytes: up to 4096 encoded bytes plus the zero written after
-    ' them.
-    Dim b(4096) As Byte
-    Dim enc As UTF8Encoding = New UTF8Encoding
-    enc.GetBytes(sCommand, 0, Len(sCommand), b, 0)
-    ' The trailing zero is sent but is not counted in the length prefix, and the receiver reads
-    ' only the prefixed count.
-    b(iLen) = 0
-
+    ' Each command has a connection of its own: the stream and client are closed after it, and a
+    ' new client waits for the next command.
     Try
-      strm.Write(b, 0, iLen + 1)
-    Catch ex As SocketException
-      Return "Failed"
+      Dim iLen As Int32 = Encoding.UTF8.GetByteCount(sCommand)
+      ' The receiver takes at most 4096 encoded bytes, so a longer command fails here.
+      If iLen > 4096 OrElse Not SendDWord(strm, iLen) Then Return "Failed"
+
+      ' A Dim bound of 4096 gives 4097 bytes: up to 4096 encoded bytes plus the zero written after
+      ' them.
+      Dim b(4096) As Byte
+      Dim enc As UTF8Encoding = New UTF8Encoding
+      enc.GetBytes(sCommand, 0, Len(sCommand), b, 0)
+      ' The trailing zero is sent but is not counted in the length prefix, and the receiver reads
+      ' only the prefixed count.
+      b(iLen) = 0
+
+      Try
+        strm.Write(b, 0, iLen + 1)
+      Catch ex As SocketException
+        Return "Failed"
+      Catch ex As IO.IOException
+        Return "Failed"
+      End Try
+    Finally
+      strm.Close()
+      m_irClient.Close()
+      m_irClient = New IrDAClient
     End Try
 
     Return "OK"
@@ -156,13 +167,24 @@ Public Class cIrDA
             strm.Close()
             GoTo NextLoop
           End If
+          ' A command can arrive over several reads: read until the whole count is in.
+          Dim iRead As Integer = 0
           Try
-            strm.Read(b, 0, lenCommand)
+            Do While iRead < lenCommand
+              Dim n As Integer = strm.Read(b, iRead, lenCommand - iRead)
+              If n = 0 Then Exit Do
+              iRead += n
+            Loop
           Catch ex As SocketException
+            strm.Close()
+            GoTo NextLoop
+          Catch ex As IO.IOException
             strm.Close()
             GoTo NextLoop
           End Try
           strm.Close()
+          ' A connection that closed before the whole command came shows nothing.
+          If iRead < lenCommand Then GoTo NextLoop
           Dim enc As UTF8Encoding = New UTF8Encoding
           Dim ch() As Char
           ch = enc.GetChars(b, 0, lenCommand)
@@ -178,17 +200,30 @@ NextLoop:
   End Sub
 
   ''' <summary>
-  ''' Reads the 4-byte length in BitConverter order, matching SendDWord. On a socket error it sets i
+  ''' Reads the 4-byte length in BitConverter order, matching SendDWord, over as many reads as it
+  ''' takes. On a socket or stream error, or a connection closed before the four bytes, it sets i
   ''' to 0 and returns False.
   ''' </summary>
   Private Function RecvDWord(ByVal s As IO.Stream, ByRef i As Integer) As Boolean
     Dim b(4) As Byte
+    Dim iRead As Integer = 0
     Try
-      s.Read(b, 0, 4)
+      Do While iRead < 4
+        Dim n As Integer = s.Read(b, iRead, 4 - iRead)
+        If n = 0 Then Exit Do
+        iRead += n
+      Loop
     Catch ex As SocketException
       i = 0
       Return False
+    Catch ex As IO.IOException
+      i = 0
+      Return False
     End Try
+    If iRead < 4 Then
+      i = 0
+      Return False
+    End If
     i = BitConverter.ToInt32(b, 0)
     Return True
   End Function
@@ -198,6 +233,8 @@ NextLoop:
     Try
       s.Write(b, 0, 4)
     Catch ex As SocketException
+      Return False
+    Catch ex As IO.IOException
       Return False
     End Try
     Return True

@@ -41,12 +41,13 @@ Public Class cTCPMessaging
 
     Public Function SendMessage(ByVal sMsg As String, ByVal sIPAddress As String) As Boolean
         Dim bResult As Boolean = False
+        Dim Client As TcpClient = Nothing
 
         ' Connect to the listening TCP Client:
         Try
             Dim toPC As IPAddress = IPAddress.Parse(sIPAddress)
 
-            Dim Client As New TcpClient
+            Client = New TcpClient
             Client.SendTimeout = 5
             Client.Connect(toPC.ToString, m_iPort)
             ' Translate the passed message into ASCII and store it as a Byte array.
@@ -67,6 +68,13 @@ Public Class cTCPMessaging
             MsgBox("ArgumentNullException: " + e.Message)
         Catch e As SocketException
             MsgBox("SocketException: " + e.Message + " " + sIPAddress)
+        Catch e As FormatException
+            MsgBox("FormatException: " + e.Message + " " + sIPAddress)
+        Catch e As IO.IOException
+            MsgBox("IOException: " + e.Message + " " + sIPAddress)
+        Finally
+            ' A failed connect or write leaves the client open: it is closed on every path.
+            If Client IsNot Nothing Then Client.Close()
         End Try
 
         Return bResult
@@ -86,10 +94,14 @@ Public Class cTCPMessaging
 
     Private Sub ListenerCheck()
         If (Not m_TcpListener.Pending) Then Return
+        Dim Client As TcpClient = Nothing
         Try
             ' Client has been detected
-            ' Must do a blocking read to grab all data
-            Dim Client As TcpClient = m_TcpListener.AcceptTcpClient()
+            ' Must do a blocking read to grab all data. The sender closes the connection after
+            ' its message; one that keeps it open would hold this read, on the UI thread, for ever,
+            ' so a read waits at most 2 seconds and then fails.
+            Client = m_TcpListener.AcceptTcpClient()
+            Client.ReceiveTimeout = 2000
             Dim Data As [Byte]() = New [Byte](1024) {}
             Dim sData As [String] = ""
 
@@ -110,6 +122,10 @@ Public Class cTCPMessaging
             ' Raise event
             RaiseEvent MessageReceived(sData)
         Catch ex As Exception
+            ' The message is lost: say so, as SendMessage does.
+            MsgBox(ex.GetType().Name + ": " + ex.Message)
+        Finally
+            If Client IsNot Nothing Then Client.Close()
         End Try
     End Sub
 

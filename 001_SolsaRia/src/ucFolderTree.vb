@@ -59,6 +59,11 @@ Public Class ucFolderTree
             ' While hidden, selections skip the file list, so showing it again refills the list
             ' from the current selection.
             m_FileListVisible = Value
+            ' Once the tree is filled, the list and its splitter show or hide at once.
+            If IsFilled Then
+                ListView1.Visible = m_FileListVisible
+                Splitter1.Visible = m_FileListVisible
+            End If
             If m_FileListVisible Then
                 TreeView1.Dock = DockStyle.Top
                 If TreeView1.SelectedNode IsNot Nothing Then
@@ -237,13 +242,9 @@ Public Class ucFolderTree
     End Sub
 
     Public Shared Function RemoveParenthesis(ByVal sText As String) As String
-        ' Each pass removes text from the first " (" through the first ")". A " (" at index 0 is
-        ' left alone.
-        While sText.IndexOf(" (") > 0
-            Dim start As Integer = sText.IndexOf(" (")
-            Dim [end] As Integer = sText.IndexOf(")")
-            sText = sText.Remove(start, [end] - start + 1)
-        End While
+        ' Removes each size label: " (", a number and ")" at the end of a folder's name, as
+        ' FormatSize writes it. Brackets that are part of a real name, such as "Docs (old)", stay.
+        sText = System.Text.RegularExpressions.Regex.Replace(sText, " \(\d[^()\\]*\)(?=\\|$)", "")
 
         sText = sText.Replace("\\", "\")
 
@@ -315,9 +316,10 @@ Public Class ucFolderTree
 
         If Not File.Exists(sfile) Then Return False
 
+        Dim reader As TextReader = Nothing
         Try
             Dim ser As New XmlSerializer(GetType(ArrayList))
-            Dim reader As TextReader = New StreamReader(sfile)
+            reader = New StreamReader(sfile)
             Dim o As Object = ser.Deserialize(reader)
             Dim arrNodes As ArrayList = CType(o, ArrayList)
             reader.Close()
@@ -355,6 +357,8 @@ Public Class ucFolderTree
         Catch ex2 As Exception
             ' On a read error the function returns False, so the caller rescans the folders.
             MsgBox("Error: " & ex2.Message)
+            ' A damaged file is closed here too, so that the rescan can save over it.
+            If reader IsNot Nothing Then reader.Close()
         End Try
 
         Return bLoaded

@@ -79,6 +79,10 @@ Public Class IrDAClient
         Return m_Client.GetStream()
     End Function
 
+    Public Sub Close()
+        If m_Client IsNot Nothing Then m_Client.Close()
+    End Sub
+
     Public Function DiscoverDevices(ByVal iMaxDevices As Integer) As IrDADeviceInfo()
         Dim devices As New List(Of IrDADeviceInfo)
         SyncLock IrDAListener.Listening
