@@ -7,9 +7,10 @@ Public Class cFileSystem
     Public Shared Function WriteAllText(ByVal sFile As String, ByVal sText As String) As Boolean
         Dim bSuccess As Boolean = False
         Try
-            Dim sw As StreamWriter = File.CreateText(sFile)
-            sw.Write(sText)
-            sw.Close()
+            ' A failed write still closes the file.
+            Using sw As StreamWriter = File.CreateText(sFile)
+                sw.Write(sText)
+            End Using
             bSuccess = True
         Catch ex As Exception
 
@@ -26,9 +27,9 @@ Public Class cFileSystem
     Public Shared Function AppendText(ByVal sFile As String, ByVal sText As String) As Boolean
         Dim bSuccess As Boolean = False
         Try
-            Dim sw As StreamWriter = File.AppendText(sFile)
-            sw.Write(sText)
-            sw.Close()
+            Using sw As StreamWriter = File.AppendText(sFile)
+                sw.Write(sText)
+            End Using
             bSuccess = True
         Catch ex As Exception
 

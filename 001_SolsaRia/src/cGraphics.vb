@@ -38,6 +38,7 @@ Public Class cGraphics
   Public Shared Sub DrawBox(ByVal g As Graphics, ByVal bounds As Rectangle, ByVal c As Color)
     Dim p As Pen = New Pen(c)
     g.DrawRectangle(p, bounds)
+    p.Dispose()
   End Sub
 
 
@@ -50,12 +51,14 @@ Public Class cGraphics
     bounds.Width -= 1
     bounds.Height -= 1
     g.DrawRectangle(p, bounds)
+    p.Dispose()
   End Sub
 
 
   Public Shared Sub DrawBoxFilled(ByVal g As Graphics, ByVal bounds As Rectangle, ByVal c As Color)
     Dim b As Brush = New SolidBrush(c)
     g.FillRectangle(b, bounds)
+    b.Dispose()
   End Sub
 
 
@@ -69,6 +72,7 @@ Public Class cGraphics
     dy = CSng((bounds.Height - sz.Height) / 2)
     dy += bounds.Top
     g.DrawString(sText, Fnt, b, bounds.X + 2, dy)
+    b.Dispose()
   End Sub
 
 

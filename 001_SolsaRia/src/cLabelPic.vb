@@ -118,6 +118,7 @@ Public Class cLabelPic
   Public Sub RefreshText(ByVal iIndex As Integer)
     Dim g As Graphics = Parent.CreateGraphics()
     Dim sz As SizeF = g.MeasureString(m_WelnorelText(iIndex), m_WelnorelFont(iIndex))
+    g.Dispose()
 
     Dim r As Rectangle = New Rectangle( _
                       (Me.ClientSize.Width - sz.Width) / 2, _

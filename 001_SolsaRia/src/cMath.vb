@@ -34,7 +34,8 @@ Public Class cMath
       i += 1
     Loop While iRand > 0
 
-    Return iMin + i - 1
+    ' A roll past the weights for the range gives iMax.
+    Return Math.Min(iMin + i - 1, iMax)
   End Function
 
 

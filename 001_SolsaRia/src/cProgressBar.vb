@@ -240,11 +240,13 @@ Public Class cProgressBar
         ' Finish the control erase
         Dim bClear As Brush = New SolidBrush(Me.BackColor)
         g.FillRectangle(bClear, rClear)
+        bClear.Dispose()
 
         ' Draw the inner progress
         Dim rFill As Rectangle = New Rectangle(rClient.Left, rClient.Top, fillWidth, rClient.Height)
         Dim bFill As Brush = New SolidBrush(Me.m_FillColor)
         g.FillRectangle(bFill, rFill)
+        bFill.Dispose()
 
         ' Draw the text
         Dim bText As Brush = New SolidBrush(Me.m_TextColor)
@@ -254,6 +256,7 @@ Public Class cProgressBar
         x = (rClient.Width - sizeText.Width) / 2
         y = (rClient.Height - sizeText.Height) / 2
         g.DrawString(Me.m_Text, Me.m_Font, bText, x, y)
+        bText.Dispose()
 
         ' Finish the border draw
         If (Me.m_Border = True) Then

@@ -222,6 +222,8 @@ Public Class cUserOptionsPanel
         ' Controls are moved only on the first paint after Add, so later paints keep their
         ' positions.
         m_RefreshCtrlPositions = False
+        brush.Dispose()
+        boldFont.Dispose()
     End Sub
 
 End Class

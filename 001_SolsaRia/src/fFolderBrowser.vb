@@ -29,6 +29,6 @@ Public Class fFolderBrowser
     End Sub
 
     Private Sub ListView1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListView1.SelectedIndexChanged
-        btnOK.Enabled = True
+        btnOK.Enabled = ListView1.SelectedIndices.Count > 0
     End Sub
 End Class
