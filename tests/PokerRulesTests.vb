@@ -48,6 +48,31 @@ Public Class PokerRulesTests
         Dim res As cPoker.cBestHandResults = cPoker.FindBestHands(hands, False)
         Assert.Equal(2, res.NumWinners)
         Assert.Equal({2, 3, 0, 1}, res.BestHands.Select(Function(c) c.iPlayer).ToArray())
+        ' A pair's third kicker, and two pair's fifth card below the higher pair, decide.
+        hands = {MakeHand(0, "9S", "9H", "KC", "7D", "4S"), MakeHand(1, "9C", "9D", "KH", "7S", "5C")}
+        res = cPoker.FindBestHands(hands, False)
+        Assert.Equal(1, res.NumWinners)
+        Assert.Equal(1, res.BestHands(0).iPlayer)
+        hands = {MakeHand(0, "9S", "9H", "6C", "6D", "5S"), MakeHand(1, "9C", "9D", "6H", "6S", "3C")}
+        res = cPoker.FindBestHands(hands, False)
+        Assert.Equal(1, res.NumWinners)
+        Assert.Equal(0, res.BestHands(0).iPlayer)
+    End Sub
+
+    <Fact>
+    Public Sub TheOddsAgainstAnOpponentFollowThatOpponentsRaises()
+        ' Deuces and treys wild: seat 1 holds three kings against seat 2's showing pair of nines.
+        g_SetGame(2)
+        Dim hands() As cHand = {MakeHand(0, "AS", "AH", "AC", "AD", "QS"),
+                                MakeHand(1, "KS", "KH", "KC", "7D", "8S"),
+                                MakeHand(2, "4C", "5D", "9H", "9D", "6S")}
+        hands(0).Folded = True
+        g_Players(1).NumRaisesThisHand = 0
+        g_Players(2).NumRaisesThisHand = 0
+        Dim sgQuiet As Single = cPokerGuess.OddsOfBeating(1, hands)
+        ' An opponent who has raised all along is taken to hold more.
+        g_Players(2).NumRaisesThisHand = 3
+        Assert.True(cPokerGuess.OddsOfBeating(1, hands) < sgQuiet)
     End Sub
 
     <Fact>

@@ -65,6 +65,9 @@ Public Class SignInTests
 
     <Fact>
     Public Sub RenameAndDeleteChangeTheSavedGames()
+        g_NewGame("Bob")
+        g_SaveGame()
+        Dim sBob As String = IO.File.ReadAllText(g_GetFilenameFromName("Bob"))
         g_NewGame("Eve")
         g_SaveGame()
         OnUi(Sub()
@@ -82,6 +85,14 @@ Public Class SignInTests
                          f.mnuRename.PerformClick()
                      End Using
                      Assert.True(IO.File.Exists(g_GetFilenameFromName("Eva")))
+                     ' Another player's name is refused, and that player's game stays as it was.
+                     Using d As New DialogAnswerer(DialogResult.OK) With {.OnDialog = Sub(dlg) dlg.Controls.OfType(Of TextBox).ToList().ForEach(Sub(tb) tb.Text = "Bob")}
+                         f.mnuRename.PerformClick()
+                         Assert.Contains(d.Seen, Function(s) s.Contains("Could not rename!"))
+                     End Using
+                     Assert.True(IO.File.Exists(g_GetFilenameFromName("Eva")))
+                     Assert.Equal(sBob, IO.File.ReadAllText(g_GetFilenameFromName("Bob")))
+                     f.ListBox1.SelectedItem = "Eva"
                      ' Delete asks twice; No to either keeps the game.
                      Using d As New DialogAnswerer(DialogResult.No)
                          f.mnuDelete.PerformClick()
@@ -227,10 +238,13 @@ Public Class SignInTests
                      f.mnuResetCash.PerformClick()
                      Assert.Equal(1000, g_Players(2).Cash)
                      Assert.Equal(88, g_Players(3).Cash)
-                     Using d As New DialogAnswerer(DialogResult.OK)
+                     ' No graph covers the caption of another.
+                     Dim bCovered As Boolean = True
+                     Using d As New DialogAnswerer(DialogResult.OK) With {.OnDialog = Sub(dlg) bCovered = dlg.Controls.OfType(Of Label).Any(Function(l) dlg.Controls.OfType(Of ucGraph).Any(Function(g) g.Bounds.IntersectsWith(New Rectangle(l.Left, l.Top, l.Width, l.Height - 3))))}
                          f.btnGraphs.PerformClick()
                          Assert.StartsWith("fGraphs:", d.Seen.Single())
                      End Using
+                     Assert.False(bCovered)
                      f.TabControl1.SelectedTab = f.tbHOF
                      Assert.Equal("Star", f.lvHOF.Items(0).Text)
                      Using d As New DialogAnswerer(DialogResult.No)

@@ -216,6 +216,20 @@ Public Class TableTests
     End Sub
 
     <Fact>
+    Public Sub AHandWithNoOneElseInEndsAtOnce()
+        ' On a friendly table, cash from 50 to 99 is out without a loan.
+        g_UserOptions.TableType = cUserOptions.eTABLETYPE.FRIENDLY
+        For p As Integer = 1 To 6
+            g_Players(p).Cash = 80
+        Next
+        OnUi(Sub()
+                 Dim t As cTable = OpenTable()
+                 Assert.True(Results(t).Visible)
+                 Assert.False(TurnPanel(t).Visible)
+             End Sub)
+    End Sub
+
+    <Fact>
     Public Sub QuitDuringAHandAsksFirstAndGivesThePotBack()
         OnUi(Sub()
                  Dim t As cTable = OpenTable()

@@ -153,6 +153,7 @@ Partial Public Class cCard
        backRect.Height *= 2
      End If
      g.FillRectangle(sb, backRect)
+     sb.Dispose()
    Else
      'Draw by deck preference
      Select Case g_UserOptions.Deck
@@ -161,6 +162,7 @@ Partial Public Class cCard
          'draw card background
          Dim sb As New SolidBrush(Color.White)
          g.FillRectangle(sb, m_Rect1)
+         sb.Dispose()
          Dim sCard As String = ""
          ' The text deck label is the first letter of rank and suit. Queen of Hearts gives "QH"
          ' and ten of Clubs gives "TC".
@@ -215,6 +217,7 @@ Partial Public Class cCard
        bounds.Height *= 2
      End If
      g.FillRectangle(sb, bounds)
+     sb.Dispose()
    Else
 
      Select Case iDeck
@@ -222,6 +225,7 @@ Partial Public Class cCard
          'draw card background
          Dim sb As New SolidBrush(Color.White)
          g.FillRectangle(sb, bounds)
+         sb.Dispose()
          Dim sCard As String = ""
          sCard = RankText(_Rank).Substring(0, 1) & SuitText(_Suit).Substring(0, 1)
          Dim cInk As Color = Color.Black
@@ -231,6 +235,7 @@ Partial Public Class cCard
          End Select
          Dim font As New Font("Tahoma", 8, FontStyle.Bold)
          cGraphics.DrawText(g, bounds, sCard, cInk, font, cGraphics.TEXTALIGNX.CENTER, cGraphics.TEXTALIGNY.MIDDLE)
+         font.Dispose()
        Case Else
          'draw image
          Dim iIndex As Integer = _Rank - 1

@@ -93,11 +93,14 @@ Public Class cPoker
         iNumDupes += 1
       End If
       ' AnalyzeHand calls this with ranks rising from 2 to 14, so on equal counts the higher rank
-      ' wins, and iBestRank2 gets the best rank held just before it.
+      ' wins, and iBestRank2 gets the best rank held just before it, or a smaller group found after
+      ' it, such as the kings of three fives and two kings.
       If _iNumberOf >= iBestNumberOf AndAlso _iRank > iBestRank Then
         iBestRank2 = iBestRank
         iBestRank = _iRank
         iBestNumberOf = _iNumberOf
+      ElseIf _iNumberOf >= 2 Then
+        iBestRank2 = _iRank
       End If
     End Sub
   End Class
@@ -424,6 +427,7 @@ Public Class cPoker
           Result.hranks(r) = dupeInfo.iBestRank2
         Next
         Dim al As New ArrayList
+        al.Add(Result.hranks(0))
         al.Add(Result.hranks(3))
         Result.hranks(4) = cPoker.FindBestRankNotIncluding(Hand, bUpCardsOnly, al)
       ElseIf dupeInfo.iBestNumberOf = 2 Then
@@ -432,6 +436,9 @@ Public Class cPoker
         Result.ranks(0) = dupeInfo.iBestRank
         Result.sText = "Pair of " & cCard.RankText(Result.ranks(0)) & "s"
         'Figure hranks
+        For r = 0 To 1
+          Result.hranks(r) = dupeInfo.iBestRank
+        Next
         Dim al As New ArrayList
         For r = 2 To 4
           al.Add(Result.hranks(r - 1))

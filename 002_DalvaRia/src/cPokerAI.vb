@@ -77,6 +77,7 @@ Public Class cPokerAI
         'Get a count of how many other players are still in the game
         iNumOtherPlayers = 0
         m_iNumOtherWilds = 0
+        m_iMaxWildsPlayerShowing = 0
 
         'Run the analyzer on my own hand
         cph = cPoker.AnalyzeHand(Hands(iPlayer), False, False)

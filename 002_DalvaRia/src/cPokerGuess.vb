@@ -181,6 +181,7 @@ Public Class cPokerGuess
     For i = 0 To _Hands.Length - 1
       If i <> iPlayer AndAlso _Hands(i).Folded = False Then
         Dim cph2 As cPoker.cPokerHand = cPoker.AnalyzeHand(_Hands(i), True, False)
+        cph2.iPlayer = i
         Dim curSingle As Single = oi.GetOddsOfBeating(cph2)
         If curSingle < sg Then sg = curSingle
       End If
@@ -259,10 +260,10 @@ Public Class cPokerGuess
       Dim cphGuess As cPoker.cPokerHand
       Dim iPHC As Integer = 0
 
-      ' The opponent's guess is applied only when m_CurPlayer is below 4. Otherwise the showing
-      ' hand is used as it is.
+      ' The opponent's guess, from the opponent's own play, is applied only when m_CurPlayer is
+      ' below 4. Otherwise the showing hand is used as it is.
       If m_CurPlayer < 4 Then
-        cphGuess = GuessHand(cphShowing, g_Players(m_CurPlayer))
+        cphGuess = GuessHand(cphShowing, g_Players(cphShowing.iPlayer))
       Else
         cphGuess = cphShowing
       End If

@@ -18,6 +18,7 @@ Public Class cStats
   Public Sub Init()
     m_BestHandPH = cPoker.POKERHAND.FOLDED
     m_BestHandRanks(0) = 0
+    m_BestHandRanks(1) = 0
     m_BestHandText = ""
     m_BestHandWho = ""
 

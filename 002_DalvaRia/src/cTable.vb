@@ -438,7 +438,7 @@ Public Class cTable
         Else
             sText += "Player " + CStr(arrCPH(0).iPlayer + 1) + ": Wins!" + vbCrLf
             For p = 1 To m_NumPlayers - 1
-                If Not g_Players(p).IsOut Then
+                If Not g_Players(arrCPH(p).iPlayer).IsOut Then
                     sWinner = g_Players(arrCPH(p).iPlayer).Name
                     sText += sWinner + ": Folded" + vbCrLf
                 End If
@@ -631,6 +631,7 @@ Public Class cTable
 
         If NumberOfFoldedPlayers() >= m_NumPlayers - 1 Then
             DoEndOfGame()
+            Exit Sub
         End If
         m_CurPlayer = iPlayer
         sPname = g_Players(m_CurPlayer).Name

@@ -27,6 +27,7 @@ Public Class cTurnPanel
             m_IsHuman = value
             btnA.Visible = m_IsHuman
             btnB.Visible = m_IsHuman
+            btnC.Visible = m_IsHuman
             ' bDEBUG is True. A human panel gets the label plus three buttons, 11 + 12 + 12 + 12 =
             ' 47 at designer sizes, and any other panel gets only the label height.
             Select Case m_IsHuman

@@ -14,8 +14,9 @@ Public Class fGraphs
         Me.Label1.Text = "Current Cash"
 
         ' Each graph is half the client width minus 8 wide. For example, a width of 240 gives 112.
-        ' A width of 241 gives 112.5, which CInt rounds to the even 112.
-        Dim rBarHeight As Integer = 132
+        ' A width of 241 gives 112.5, which CInt rounds to the even 112. It reaches down to the
+        ' next label in its column: 81 high with the designer's labels.
+        Dim rBarHeight As Integer = Me.Label2.Top - Me.Label1.Bottom + 3
         Dim iBarWidth As Integer = CInt(Me.ClientSize.Width / 2 - 8)
 
         Dim dData() As Double = Nothing

@@ -159,6 +159,7 @@ Public Class fSignIn
                 Dim asContent() As String = {My.Resources.SignInHelpHTML}
                 f.Init("Sign-In Help", asContent, 0)
                 f.ShowDialog()
+                f.Dispose()
 
             Case cILToolbar.USERCLICKENUM.QUIT
                 ' Disabled so no further clicks are handled after CLOSE is set.
@@ -189,10 +190,11 @@ Public Class fSignIn
         If String.Compare(sOldFilename, sNewFilename, True) = 0 Then Return
 
         ' Renaming is a copy and then a delete. The old file is removed only after the new write
-        ' reports success. An empty read counts as a failure, so nothing is written.
+        ' reports success. An empty read, or a name another player already has, counts as a
+        ' failure, so nothing is written.
         Dim sOldContents As Object = cFileSystem.ReadAllText(sOldFilename)
         Dim ok As Boolean = False
-        If (sOldContents <> "") Then
+        If (sOldContents <> "") AndAlso Not File.Exists(sNewFilename) Then
             If (cFileSystem.WriteAllText(sNewFilename, sOldContents)) Then
                 File.Delete(sOldFilename)
                 ok = True

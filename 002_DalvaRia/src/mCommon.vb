@@ -363,8 +363,10 @@ Module mCommon
         End If
         Dim fNewGame As New fNewGame
         If fNewGame.ShowDialog <> DialogResult.OK Then
+            fNewGame.Dispose()
             Return False
         End If
+        fNewGame.Dispose()
         g_cStats.TotalRake = 0
         g_ResetPlayersCash()
         g_ResetPlayersStats()

@@ -8,6 +8,7 @@ Partial Class ucGraph
         If disposing AndAlso Not (Me.components Is Nothing) Then
             Me.components.Dispose()
         End If
+        If disposing Then m_BarFont.Dispose()
         MyBase.Dispose(disposing)
     End Sub
 

@@ -94,6 +94,9 @@ Public Class ucGraph
                 m_YMin = Y
             End If
         Next
+        ' A graph already on the screen draws the new bars.
+        Me.Invalidate()
+        Return True
     End Function
 
     Private Sub Me_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyClass.Paint
