@@ -167,14 +167,9 @@ Public Class cIrDA
             strm.Close()
             GoTo NextLoop
           End If
-          ' A command can arrive over several reads: read until the whole count is in.
           Dim iRead As Integer = 0
           Try
-            Do While iRead < lenCommand
-              Dim n As Integer = strm.Read(b, iRead, lenCommand - iRead)
-              If n = 0 Then Exit Do
-              iRead += n
-            Loop
+            iRead = ReadAll(strm, b, lenCommand)
           Catch ex As SocketException
             strm.Close()
             GoTo NextLoop
@@ -208,11 +203,7 @@ NextLoop:
     Dim b(4) As Byte
     Dim iRead As Integer = 0
     Try
-      Do While iRead < 4
-        Dim n As Integer = s.Read(b, iRead, 4 - iRead)
-        If n = 0 Then Exit Do
-        iRead += n
-      Loop
+      iRead = ReadAll(s, b, 4)
     Catch ex As SocketException
       i = 0
       Return False
@@ -226,6 +217,20 @@ NextLoop:
     End If
     i = BitConverter.ToInt32(b, 0)
     Return True
+  End Function
+
+  ''' <summary>
+  ''' A message can arrive over several reads: reads until iCount bytes are in or the connection
+  ''' closes, and returns the number read.
+  ''' </summary>
+  Private Function ReadAll(ByVal s As IO.Stream, ByVal b() As Byte, ByVal iCount As Integer) As Integer
+    Dim iRead As Integer = 0
+    Do While iRead < iCount
+      Dim n As Integer = s.Read(b, iRead, iCount - iRead)
+      If n = 0 Then Exit Do
+      iRead += n
+    Loop
+    Return iRead
   End Function
 
   Private Function SendDWord(ByVal s As IO.Stream, ByVal i As Integer) As Boolean
