@@ -176,4 +176,26 @@ Public Class TableRulesTests
                  End Using
              End Sub)
     End Sub
+
+    <Fact>
+    Public Sub AnOpponentsWildsWeighOnlyTheTurnTheyAreShownIn()
+        ' Deuces and treys wild, all seven cards dealt: seat 5 holds kings full against seat 1.
+        g_SetGame(2)
+        Dim ai As New cPokerAI
+        Dim bets() As Integer = {0, 1, 0, 0, 0, 0}
+        Dim Seats = Function(sOpponent() As String) As cHand()
+                        Dim hands(5) As cHand
+                        For p As Integer = 0 To 5
+                            hands(p) = MakeHand(p, "AS", "AH", "4C", "5D", "8H", "9D", "6D")
+                            hands(p).Folded = p <> 1 AndAlso p <> 5
+                        Next
+                        hands(1) = MakeHand(1, sOpponent)
+                        hands(5) = MakeHand(5, "KS", "KH", "KC", "7D", "7S", "9C", "4D")
+                        Return hands
+                    End Function
+        ' Three wilds showing: the full house folds.
+        Assert.Equal(0, ai.ChooseBet(5, Seats({"AS", "AH", "2C", "2D", "3H", "5C", "6D"}), bets, 1, 0, 1))
+        ' The next turn, against no wilds, the same player stays in.
+        Assert.True(ai.ChooseBet(5, Seats({"AS", "AH", "4C", "5D", "8H", "9D", "6D"}), bets, 1, 0, 1) >= 1)
+    End Sub
 End Class
