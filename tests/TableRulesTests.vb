@@ -187,8 +187,9 @@ Public Class TableRulesTests
                         Dim hands(5) As cHand
                         For p As Integer = 0 To 5
                             hands(p) = MakeHand(p, "AS", "AH", "4C", "5D", "8H", "9D", "6D")
-                            hands(p).Folded = p <> 1 AndAlso p <> 5
+                            hands(p).Folded = True
                         Next
+                        ' Seats 1 and 5 get new hands, still in.
                         hands(1) = MakeHand(1, sOpponent)
                         hands(5) = MakeHand(5, "KS", "KH", "KC", "7D", "7S", "9C", "4D")
                         Return hands
