@@ -1,5 +1,5 @@
 Public Class fHelpPages
-    Private Sub fSignInHelp_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub fHelpPages_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Shows the page chosen in Init, so Init must run before the form loads and iCurPage must
         ' index into the array.
         WebBrowser1.DocumentText = m_sPagesArray(m_iCurPage)
@@ -29,10 +29,10 @@ Public Class fHelpPages
     End Sub
 
     Private Sub MenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem1.Click, MenuItem2.Click
-        Dim tro As System.Windows.Forms.MenuItem = CType(sender, System.Windows.Forms.MenuItem)
+        Dim mi As System.Windows.Forms.MenuItem = CType(sender, System.Windows.Forms.MenuItem)
         ' The action depends on the item's caption, so the captions set in Init decide what each
         ' click does.
-        Select Case tro.Text
+        Select Case mi.Text
             Case "OK"
                 Me.Close()
             Case "Prev"

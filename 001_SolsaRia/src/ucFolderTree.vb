@@ -366,7 +366,7 @@ Public Class ucFolderTree
 
 #End Region
 
-    Private Sub picRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRefresh.Click
+    Private Sub mnuRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRefresh.Click
         Dim sDir As String
         sDir = RemoveParenthesis(TreeView1.SelectedNode.FullPath)
         FillTree(sDir, False)

@@ -35,7 +35,7 @@ Public Class fMain
     ''' KeyPreview lets the form see keys before its controls; hardware button 3 matches the one
     ''' registered in Load.
     ''' </summary>
-    Private Sub fMe_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub fMain_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Dim iButton As Integer = cHardware.Handle_KeyUp(sender, e)
         If iButton = 3 Then
             If btnPlay.Enabled Then btnPlay_Click(Nothing, Nothing)

@@ -91,7 +91,7 @@ Public Class fSignIn
         End If
     End Sub
 
-    Private Sub fMe_Keydown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub fSignIn_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Dim KeyPressed As Integer = cHardware.Handle_KeyUp(sender, e)
 
         Select Case KeyPressed

@@ -99,13 +99,13 @@ Public Class ucGraph
         Return True
     End Function
 
-    Private Sub Me_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyClass.Paint
+    Private Sub ucGraph_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyClass.Paint
         ' Both zero checks stop drawing before any data is set, and they keep the two ratios below
         ' from dividing by zero.
         If m_XMax = 0 Then Exit Sub
         If m_YMax = 0 Then Exit Sub
 
-        Dim mG As Drawing.Graphics = e.Graphics
+        Dim g As Drawing.Graphics = e.Graphics
         Dim rBar As Rectangle
         Dim iIndex As Integer
         Dim r As Rectangle = cGraphics.GetControlBounds(Me)
@@ -121,7 +121,7 @@ Public Class ucGraph
         ' The centre line is always at half the control height.
         If m_ShowCenter Then
             Dim YCenter As Double = r.Height / 2
-            cGraphics.DrawLine(mG, r.X, YCenter, r.Right, YCenter, m_CenterColor)
+            cGraphics.DrawLine(g, r.X, YCenter, r.Right, YCenter, m_CenterColor)
         End If
         Dim YActual As Double
         For Each Y In m_DataY
@@ -131,12 +131,12 @@ Public Class ucGraph
             ' values gives slots about 35 pixels wide.
             rBar = New Rectangle(X, YActual, XRatio - 1, r.height - YActual)
             If m_DataColors Is Nothing Then
-                cGraphics.DrawBoxFilled(mG, rBar, m_DataColor)
+                cGraphics.DrawBoxFilled(g, rBar, m_DataColor)
             Else
-                cGraphics.DrawBoxFilled(mG, rBar, m_DataColors(iIndex))
+                cGraphics.DrawBoxFilled(g, rBar, m_DataColors(iIndex))
             End If
             'Put the Number under the bar
-            cGraphics.DrawText(mG, rBar, Format(iIndex + 1, ""), Color.Black, m_BarFont, cGraphics.TEXTALIGNX.CENTER, cGraphics.TEXTALIGNY.BOTTOM)
+            cGraphics.DrawText(g, rBar, Format(iIndex + 1, ""), Color.Black, m_BarFont, cGraphics.TEXTALIGNX.CENTER, cGraphics.TEXTALIGNY.BOTTOM)
             X += XRatio
             iIndex += 1
         Next
