@@ -11,10 +11,6 @@ Public Class cUserOptionsPanel
         DURATION
         COLOR
         TRUEFALSE
-        oTrueFalse = TRUEFALSE
-        oList = TEXTENUM
-        INTEGERLIST = TEXTENUM
-        MONOTONICINTEGER = NUMBER
     End Enum
 
     ''' <summary>

@@ -24,8 +24,8 @@ Public Class fNewGame
             .Text = "New Poker Game"
             .Clear()
             ' Choices are separated by "|".
-            .Add("Start Money", cUserOptionsPanel.OptionType.INTEGERLIST, g_UserOptions.StartMoney.ToString(), "500|1000|2000", Nothing)
-            .Add("Number of Players", cUserOptionsPanel.OptionType.MONOTONICINTEGER, g_UserOptions.NumPlayers, 7, New Integer() {2, 7})
+            .Add("Start Money", cUserOptionsPanel.OptionType.TEXTENUM, g_UserOptions.StartMoney.ToString(), "500|1000|2000", Nothing)
+            .Add("Number of Players", cUserOptionsPanel.OptionType.NUMBER, g_UserOptions.NumPlayers, 7, New Integer() {2, 7})
         End With
     End Sub
 

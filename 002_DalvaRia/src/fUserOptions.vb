@@ -50,18 +50,18 @@ Public Class fUserOptions
             .Text = "User Interface"
             .Clear()
             If uo.Deck = 1 Then
-                .Add("Card Graphics", SolsaRia.cUserOptionsPanel.OptionType.oTrueFalse, True, True)
+                .Add("Card Graphics", SolsaRia.cUserOptionsPanel.OptionType.TRUEFALSE, True, True)
             Else
-                .Add("Card Graphics", SolsaRia.cUserOptionsPanel.OptionType.oTrueFalse, False, True)
+                .Add("Card Graphics", SolsaRia.cUserOptionsPanel.OptionType.TRUEFALSE, False, True)
             End If
             ' The choices are separated by pipes. The chosen text is read back as a string on
             ' close.
-            .Add("AI Speed", SolsaRia.cUserOptionsPanel.OptionType.oList, uo.sSpeed, "Slow|Medium|Fast|Zippy")
-            .Add("Quick When Fold", SolsaRia.cUserOptionsPanel.OptionType.oTrueFalse, uo.FoldSpeed, True)
-            .Add("Use Hardware Buttons", SolsaRia.cUserOptionsPanel.OptionType.oTrueFalse, uo.bHardwareButtons, True)
-            .Add("Quick Start", SolsaRia.cUserOptionsPanel.OptionType.oTrueFalse, uo.QuickStart, False)
-            .Add("Show Hints", SolsaRia.cUserOptionsPanel.OptionType.oTrueFalse, uo.ShowHints, False)
-            .Add("Show Splash Screen", SolsaRia.cUserOptionsPanel.OptionType.oTrueFalse, uo.ShowSplash, False)
+            .Add("AI Speed", SolsaRia.cUserOptionsPanel.OptionType.TEXTENUM, uo.sSpeed, "Slow|Medium|Fast|Zippy")
+            .Add("Quick When Fold", SolsaRia.cUserOptionsPanel.OptionType.TRUEFALSE, uo.FoldSpeed, True)
+            .Add("Use Hardware Buttons", SolsaRia.cUserOptionsPanel.OptionType.TRUEFALSE, uo.bHardwareButtons, True)
+            .Add("Quick Start", SolsaRia.cUserOptionsPanel.OptionType.TRUEFALSE, uo.QuickStart, False)
+            .Add("Show Hints", SolsaRia.cUserOptionsPanel.OptionType.TRUEFALSE, uo.ShowHints, False)
+            .Add("Show Splash Screen", SolsaRia.cUserOptionsPanel.OptionType.TRUEFALSE, uo.ShowSplash, False)
         End With
 
     End Sub
