@@ -195,7 +195,7 @@ Public Class SignInTests
         OnUi(Sub()
                  Using f As New fUserOptions
                      f.Show()
-                     Dim boxes As List(Of ComboBox) = f.CUserOptionsTimer.Controls.OfType(Of ComboBox).ToList()
+                     Dim boxes As List(Of ComboBox) = f.CUserOptionsUserInterface.Controls.OfType(Of ComboBox).ToList()
                      Assert.Equal("True", boxes(0).Text)
                      Assert.Equal("Zippy", boxes(1).Text)
                      boxes(0).SelectedItem = "False"
@@ -214,7 +214,7 @@ Public Class SignInTests
                      Using d As New DialogAnswerer(DialogResult.Yes)
                          f.btnOptionDefaults.PerformClick()
                      End Using
-                     Assert.Equal("Medium", f.CUserOptionsTimer.GetValueString("AI Speed"))
+                     Assert.Equal("Medium", f.CUserOptionsUserInterface.GetValueString("AI Speed"))
                      f.Close()
                  End Using
              End Sub)

@@ -20,17 +20,17 @@ Partial Class fUserOptions
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
     Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
-    Friend WithEvents tbpPlayback As System.Windows.Forms.TabPage
-    Friend WithEvents CUserOptionsTimer As SolsaRia.cUserOptionsPanel
+    Friend WithEvents tbpOptions As System.Windows.Forms.TabPage
+    Friend WithEvents CUserOptionsUserInterface As SolsaRia.cUserOptionsPanel
     Friend WithEvents ContextMenu1 As System.Windows.Forms.ContextMenu
     Friend WithEvents mnuResetCash As System.Windows.Forms.MenuItem
     Friend WithEvents mnuResetBest As System.Windows.Forms.MenuItem
     Friend WithEvents mnuResetStats As System.Windows.Forms.MenuItem
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.TabControl1 = New System.Windows.Forms.TabControl
-        Me.tbpPlayback = New System.Windows.Forms.TabPage
+        Me.tbpOptions = New System.Windows.Forms.TabPage
         Me.btnOptionDefaults = New System.Windows.Forms.Button
-        Me.CUserOptionsTimer = New SolsaRia.cUserOptionsPanel
+        Me.CUserOptionsUserInterface = New SolsaRia.cUserOptionsPanel
         Me.ContextMenu1 = New System.Windows.Forms.ContextMenu
         Me.mnuResetCash = New System.Windows.Forms.MenuItem
         Me.mnuResetBest = New System.Windows.Forms.MenuItem
@@ -44,12 +44,12 @@ Partial Class fUserOptions
         Me.ColumnHeader7 = New System.Windows.Forms.ColumnHeader
         Me.ColumnHeader8 = New System.Windows.Forms.ColumnHeader
         Me.TabControl1.SuspendLayout()
-        Me.tbpPlayback.SuspendLayout()
+        Me.tbpOptions.SuspendLayout()
         Me.SuspendLayout()
         '
         'TabControl1
         '
-        Me.TabControl1.Controls.Add(Me.tbpPlayback)
+        Me.TabControl1.Controls.Add(Me.tbpOptions)
         Me.TabControl1.Dock = System.Windows.Forms.DockStyle.Fill
         Me.TabControl1.Location = New System.Drawing.Point(0, 0)
         Me.TabControl1.Name = "TabControl1"
@@ -58,14 +58,14 @@ Partial Class fUserOptions
         Me.TabControl1.TabIndex = 0
         Me.TabControl1.TabStop = False
         '
-        'tbpPlayback
+        'tbpOptions
         '
-        Me.tbpPlayback.Controls.Add(Me.btnOptionDefaults)
-        Me.tbpPlayback.Controls.Add(Me.CUserOptionsTimer)
-        Me.tbpPlayback.Location = New System.Drawing.Point(0, 0)
-        Me.tbpPlayback.Name = "tbpPlayback"
-        Me.tbpPlayback.Size = New System.Drawing.Size(240, 271)
-        Me.tbpPlayback.Text = "Options"
+        Me.tbpOptions.Controls.Add(Me.btnOptionDefaults)
+        Me.tbpOptions.Controls.Add(Me.CUserOptionsUserInterface)
+        Me.tbpOptions.Location = New System.Drawing.Point(0, 0)
+        Me.tbpOptions.Name = "tbpOptions"
+        Me.tbpOptions.Size = New System.Drawing.Size(240, 271)
+        Me.tbpOptions.Text = "Options"
         '
         'btnOptionDefaults
         '
@@ -76,11 +76,11 @@ Partial Class fUserOptions
         Me.btnOptionDefaults.TabIndex = 4
         Me.btnOptionDefaults.Text = "Defaults"
         '
-        'CUserOptionsTimer
+        'CUserOptionsUserInterface
         '
-        Me.CUserOptionsTimer.Location = New System.Drawing.Point(7, 48)
-        Me.CUserOptionsTimer.Name = "CUserOptionsTimer"
-        Me.CUserOptionsTimer.Size = New System.Drawing.Size(226, 159)
+        Me.CUserOptionsUserInterface.Location = New System.Drawing.Point(7, 48)
+        Me.CUserOptionsUserInterface.Name = "CUserOptionsUserInterface"
+        Me.CUserOptionsUserInterface.Size = New System.Drawing.Size(226, 159)
         '
         'ContextMenu1
         '
@@ -156,7 +156,7 @@ Partial Class fUserOptions
         Me.Name = "fUserOptions"
         Me.Text = "fUserOptions"
         Me.TabControl1.ResumeLayout(False)
-        Me.tbpPlayback.ResumeLayout(False)
+        Me.tbpOptions.ResumeLayout(False)
         Me.ResumeLayout(False)
 
     End Sub

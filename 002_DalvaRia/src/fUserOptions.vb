@@ -22,19 +22,19 @@ Public Class fUserOptions
     ''' </summary>
     Private Sub fUserOptions_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         ' Deck is kept as an integer: 1 for card graphics on, 0 for off.
-        If CUserOptionsTimer.GetValueBool("Card Graphics") Then
+        If CUserOptionsUserInterface.GetValueBool("Card Graphics") Then
             g_UserOptions.Deck = 1
         Else
             g_UserOptions.Deck = 0
         End If
 
-        g_UserOptions.sSpeed = CUserOptionsTimer.GetValueString("AI Speed")
-        g_UserOptions.bHardwareButtons = CUserOptionsTimer.GetValueBool("Use Hardware Buttons")
-        g_UserOptions.FoldSpeed = CUserOptionsTimer.GetValueBool("Quick When Fold")
+        g_UserOptions.sSpeed = CUserOptionsUserInterface.GetValueString("AI Speed")
+        g_UserOptions.bHardwareButtons = CUserOptionsUserInterface.GetValueBool("Use Hardware Buttons")
+        g_UserOptions.FoldSpeed = CUserOptionsUserInterface.GetValueBool("Quick When Fold")
         ' In VB, CInt(True) gives -1 and CInt(False) gives 0, so QuickStart holds -1 or 0.
-        g_UserOptions.QuickStart = CInt(CUserOptionsTimer.GetValueBool("Quick Start"))
-        g_UserOptions.ShowHints = CUserOptionsTimer.GetValueBool("Show Hints")
-        g_UserOptions.ShowSplash = CUserOptionsTimer.GetValueBool("Show Splash Screen")
+        g_UserOptions.QuickStart = CInt(CUserOptionsUserInterface.GetValueBool("Quick Start"))
+        g_UserOptions.ShowHints = CUserOptionsUserInterface.GetValueBool("Show Hints")
+        g_UserOptions.ShowSplash = CUserOptionsUserInterface.GetValueBool("Show Splash Screen")
 
         g_UserOptions.Save()
         ' A width over 330 counts as VGA, the same test as IsVGA below.
@@ -45,7 +45,7 @@ Public Class fUserOptions
 
         Dim uo As cUserOptions = g_UserOptions
         ' This runs on load and after a reset, so the panel is cleared and rebuilt each time.
-        With Me.CUserOptionsTimer
+        With Me.CUserOptionsUserInterface
             .IsVGA = (Me.Width > 330)
             .Text = "User Interface"
             .Clear()
