@@ -496,7 +496,7 @@ Public Class cPoker
     Return result
   End Function
 
-  Public Shared Function GetLowestCardRankXXX(ByVal Hand As cHand, ByVal bUpCardsOnly As Boolean) As Short
+  Public Shared Function GetLowestCardRank(ByVal Hand As cHand, ByVal bUpCardsOnly As Boolean) As Short
     Dim low As Short = 99
     Dim i As Int16
     For i = 0 To Hand.CardsDealt - 1

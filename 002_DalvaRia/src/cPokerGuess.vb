@@ -3,7 +3,7 @@ Public Class cPokerGuess
   ''' Hands and g_Players are indexed in parallel, so g_Players needs at least as many entries as
   ''' Hands.
   ''' </summary>
-  Public Shared Sub GuessAllHandsXXX(ByVal Hands() As cHand, ByVal Bets() As Integer)
+  Public Shared Sub GuessAllHands(ByVal Hands() As cHand, ByVal Bets() As Integer)
     Dim i As Integer
     For i = 0 To Hands.Length - 1
       Dim handShowing As cPoker.cPokerHand
