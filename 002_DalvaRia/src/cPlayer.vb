@@ -217,7 +217,7 @@ Public Class cPlayer
 	End Property
 	Function CheckIsOut() As Boolean
 		' Cash below 100 counts as out, even though friendly loans start only below 50.
-		m_IsOut = (m_Cash < 100)
+		m_IsOut = (m_Cash < g_MinCashOrOut)
 		Return IsOut
 	End Function
 	Property WorstCash() As Integer

@@ -18,7 +18,7 @@ Public Class fInfo
         Me.Text = "Info"
 
         ' With the "#,###" format, a count of 0 shows as an empty string.
-        UcAbout1.Init("DalvaRia", "v0.3.2.0", My.Resources.DescriptionHTML, "Hands played: " & Format(g_CumulativeStatsHandsPlayed(), "#,###"))
+        UcAbout1.Init("DalvaRia", g_VersionText, My.Resources.DescriptionHTML, "Hands played: " & Format(g_CumulativeStatsHandsPlayed(), "#,###"))
 
         WebBrowser1.DocumentText = My.Resources.HelpHTML
         Try
@@ -42,7 +42,7 @@ Public Class fInfo
         ' Rows are added in g_Players order 0 to 6 and the header can't be clicked to sort, so a
         ' row's index is the player's index; the reset menu handlers depend on this. g_Players
         ' needs at least 7 entries.
-        For iItem = 0 To 6
+        For iItem = 0 To g_MaxNumPlayers - 1
             Dim oItem As New ListViewItem(g_Players(iItem).Name)
             With oItem
                 .SubItems.Add(Format(g_Players(iItem).Cash, "#,##0"))
@@ -65,7 +65,7 @@ Public Class fInfo
         lvHOF.Items.Clear()
 
         Dim iItem As Integer
-        For iItem = 0 To 9
+        For iItem = 0 To g_MaxHOFPlayers - 1
             ' The Hall of Fame keeps a separate table of 10 slots for each start money setting,
             ' chosen by player 0's StartMoneyIndex.
             Dim oP As cPlayer = g_HOFPlayers(g_Players(0).StartMoneyIndex, iItem)

@@ -81,7 +81,7 @@ Public Class fSignIn
 
         UpdateList()
 
-        lblVersion.Text = "v0.3.2.0"
+        lblVersion.Text = g_VersionText
         btnNew.Enabled = False
 
         Randomize()

@@ -23,7 +23,7 @@ Public Class fSplash
             .WelnoRelForeColor(0) = Drawing.Color.Green
             .WelnoRelBackColor(0) = Drawing.Color.Black
             .WelnorelDropshadowPosition(0) = New System.Drawing.Point(3, 4)
-            .WelnoRelText(1) = "v0.3.2.0"
+            .WelnoRelText(1) = g_VersionText
             .WelnorelTextTop(1) = 180
             .WelnoRelForeColor(1) = Drawing.Color.Violet
             .WelnoRelBackColor(1) = Drawing.Color.Black

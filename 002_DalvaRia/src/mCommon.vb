@@ -4,10 +4,7 @@ Module mCommon
 
     Public Const g_VersionText As String = "v0.3.2.0"
     Public Const g_MinCashOrOut As Integer = 100    'Minimum amount you can give/receive in cash or chips
-    ''' <summary>
-    ''' Seven slots (0 to 6), matching g_MaxNumPlayers.
-    ''' </summary>
-    Public g_Players(6) As cPlayer
+    Public g_Players(g_MaxNumPlayers - 1) As cPlayer
     Public g_UserOptions As cUserOptions
     Public Const g_MaxNumPlayers As Integer = 7
     Public Const g_MaxHOFPlayers As Integer = 10
@@ -209,9 +206,7 @@ Module mCommon
         End If
         Do While g_State <> GAMESTATE.CLOSE
             System.Windows.Forms.Application.DoEvents()
-            ' The sleep reuses g_MinCashOrOut, so changing the cash minimum also changes this 100
-            ' ms polling interval.
-            System.Threading.Thread.Sleep(g_MinCashOrOut)
+            System.Threading.Thread.Sleep(100)
             ' Forms change g_State. The new state's form is opened before the previous state's
             ' form is closed.
             If m_StatePrev <> g_State Then
@@ -350,7 +345,7 @@ Module mCommon
     ''' </summary>
     Public Sub g_NewGame(ByVal sGameName As String)
         g_CurGameName = sGameName
-        For i As Integer = 0 To 6
+        For i As Integer = 0 To g_MaxNumPlayers - 1
             g_Players(i) = New cPlayer(i)
         Next
         g_Players(0).Name = sGameName
@@ -388,11 +383,11 @@ Module mCommon
 
     Public Sub g_Init()
         g_UserOptions = New cUserOptions
-        For i As Integer = 0 To 6
+        For i As Integer = 0 To g_MaxNumPlayers - 1
             g_Players(i) = New cPlayer(i)
         Next
         For d As Integer = 0 To 2
-            For p As Integer = 0 To 9
+            For p As Integer = 0 To g_MaxHOFPlayers - 1
                 ' Entries must exist before g_ClearHOF or FromString touch them.
                 g_HOFPlayers(d, p) = New cPlayer(p)
             Next
@@ -402,7 +397,7 @@ Module mCommon
 
     Public Sub g_ResetPlayersCash()
         Dim p As Integer
-        For p = 0 To 6
+        For p = 0 To g_MaxNumPlayers - 1
             g_Players(p).StartMoney = g_UserOptions.StartMoney
             g_Players(p).ResetCash()
         Next
@@ -410,7 +405,7 @@ Module mCommon
 
     Public Sub g_ResetPlayersStats()
         Dim p As Integer
-        For p = 0 To 6
+        For p = 0 To g_MaxNumPlayers - 1
             g_Players(p).ResetStats()
             g_Players(p).ResetBest()
         Next
@@ -464,7 +459,7 @@ Module mCommon
         Dim iRank As Integer
         iRank = 999
         iDenom = g_Players(0).StartMoneyIndex
-        For p = 0 To 9
+        For p = 0 To g_MaxHOFPlayers - 1
             Dim clsHOFPlayer As cPlayer = g_HOFPlayers(iDenom, p)
             ' The comparison is strict, so a tie goes below the existing entry.
             If Player.HandsDealt < clsHOFPlayer.HandsDealt Then
