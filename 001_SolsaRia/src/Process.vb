@@ -144,8 +144,7 @@ Public Class Process
             End Try
 
             ' An empty snapshot gives an empty array, not Nothing.
-            Dim ret2 As Process() = list.ToArray(GetType(Process))
-            Return ret2
+            Return list.ToArray(GetType(Process))
         End If
         Throw New Exception("Unable to create snapshot of running processes!")
     End Function
@@ -164,7 +163,7 @@ Public Class Process
     End Function
 
     Public Overrides Function ToString() As String
-        Return CStr(processname)
+        Return processname
     End Function
 
     Public ReadOnly Property LastError() As Integer

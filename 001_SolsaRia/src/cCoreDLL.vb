@@ -85,7 +85,7 @@ Public Class cCoreDLL
         Dim PowerStatus As New SYSTEM_POWER_STATUS_EX
         ' With fUpdate True, the driver is asked for fresh readings. A percent of 255 means the
         ' level is unknown.
-        Dim retPower As Integer = GetSystemPowerStatusEx(PowerStatus, True)
+        GetSystemPowerStatusEx(PowerStatus, True)
         Return PowerStatus.BatteryLifePercent
     End Function 'GetBatteryPercent
 
@@ -101,11 +101,10 @@ Public Class cCoreDLL
         ' CByte throws for key values above 255, such as keys combined with modifier flags. This
         ' happens outside the Try, so the exception reaches the caller.
         Dim vk As Byte = CByte(key)
-        Dim fUP As Integer = KEYEVENTF_UP
         Try
             ' Down must come before up. Without the up event, the key stays held.
             keybd_event(vk, 0, 0, 0)
-            keybd_event(vk, 0, fUP, 0)
+            keybd_event(vk, 0, KEYEVENTF_UP, 0)
         Catch ex As Exception
         End Try
     End Sub

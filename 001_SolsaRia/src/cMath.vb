@@ -25,9 +25,7 @@ Public Class cMath
   ''' that index. The weights read must total at least 100, or the loop runs past the array.
   ''' </summary>
   Public Shared Function RandomIntWeightedArray(ByVal iMin As Integer, ByVal iMax As Integer, ByVal iWeights() As Integer) As Integer
-    Dim wSum As Integer = 1 + iMax - iMin
-
-    Dim iRand As Object = RandomPercent
+    Dim iRand As Integer = RandomPercent
     Dim i As Integer = 0
     Do
       iRand -= iWeights(i)

@@ -193,7 +193,7 @@ Public Class cProgressBar
     End Sub
 
     Public Shared Function FormatAsTime(ByVal iLengthSecs As Integer) As String
-        Dim iSecs As Integer = CInt(iLengthSecs)
+        Dim iSecs As Integer = iLengthSecs
         Dim iMins As Integer
         Dim iHrs As Integer
         iMins = CInt(Int(iSecs / 60))

@@ -119,7 +119,6 @@ Public Class ucFolderTree
             ' Lets the "Loading" label paint before the scan, which can take a while.
             Application.DoEvents()
             iSize = 0
-            Dim sRoot As String = Path.GetPathRoot("\")
             iSize += FillTree(nod, "\", sCurDir)
             nod.Text &= FormatSize(iSize)
         End If
@@ -347,9 +346,6 @@ Public Class ucFolderTree
                         Else
                             nodes(i) = nodes(i - 1).Nodes.Add(Path.GetFileName(arrParts(i)))
                         End If
-                        Try
-                        Catch ex As Exception
-                        End Try
                     Next
                 End If
             Next
