@@ -457,9 +457,6 @@ Public Class cPoker
         Result.SetHandRanks(Hand, bUpCardsOnly, cPokerHand.RANKCRITERIA.ANY)
       End If
     End With
-    If Not bUpCardsOnly Then
-      Dim iWithDowncard = Result.hranks(0) 'added for a breakpoint
-    End If
     Return Result
   End Function
   Public Shared Function GetHighestCardRank( _
@@ -538,7 +535,6 @@ Public Class cPoker
           ' iPlayer keeps each hand's original index. Folded hands have the lowest type, so they
           ' sort last.
           If m_cph(j).CompareTo(m_cph(j + 1)) < 0 Then
-            cphSwap = New cPokerHand
             cphSwap = m_cph(j)
             m_cph(j) = m_cph(j + 1)
             m_cph(j + 1) = cphSwap

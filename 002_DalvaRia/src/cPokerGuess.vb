@@ -59,10 +59,7 @@ Public Class cPokerGuess
 ' **************************************
 
  Private Shared Function GuessHand_50(ByVal cphShowing As cPoker.cPokerHand, ByVal cplyr As cPlayer) As cPoker.cPokerHand
-    Dim cphGuess As New cPoker.cPokerHand
-
-    cphGuess = cphShowing
-    cphGuess.ph += 0
+    Dim cphGuess As cPoker.cPokerHand = cphShowing
 
     Return cphGuess
   End Function
@@ -75,9 +72,7 @@ Public Class cPokerGuess
   '/ GuessHand for 7 card stud when no wildcards
   ' **************************************
   Private Shared Function GuessHand_70(ByVal cphShowing As cPoker.cPokerHand, ByVal cplyr As cPlayer) As cPoker.cPokerHand
-    Dim cphGuess As New cPoker.cPokerHand
-
-    cphGuess = cphShowing
+    Dim cphGuess As cPoker.cPokerHand = cphShowing
     cphGuess.ph += 1
 
     Return cphGuess
@@ -88,9 +83,7 @@ Public Class cPokerGuess
   '/ GuessHand for 7 card stud when one wildcard
   ' **************************************
   Private Shared Function GuessHand_71(ByVal cphShowing As cPoker.cPokerHand, ByVal cplyr As cPlayer) As cPoker.cPokerHand
-    Dim cphGuess As New cPoker.cPokerHand
-
-    cphGuess = cphShowing
+    Dim cphGuess As cPoker.cPokerHand = cphShowing
     cphGuess.ph += 1
 
     Return cphGuess
@@ -101,9 +94,7 @@ Public Class cPokerGuess
   ' **************************************
   ' Going to assume an up-card will have one down-card "to match"
   Private Shared Function GuessHand_72(ByVal cphShowing As cPoker.cPokerHand, ByVal cplyr As cPlayer) As cPoker.cPokerHand
-    Dim cphGuess As New cPoker.cPokerHand
-
-    cphGuess = cphShowing
+    Dim cphGuess As cPoker.cPokerHand = cphShowing
     ' The threshold can be fractional. After 5 cards dealt, 2.5 means 3 raises are needed, and
     ' after 6 cards, 3 raises.
     Dim bHasBeenRaising As Boolean = (cplyr.NumRaisesThisHand >= (cphShowing.iCardsDealt / 2))
@@ -170,7 +161,6 @@ Public Class cPokerGuess
   'we can take reasonable risks).
 
   Public Shared Function OddsOfBeating(ByVal iPlayer As Integer, ByVal _Hands() As cHand) As Single
-    Dim cphShowing As cPoker.cPokerHand = cPoker.AnalyzeHand(_Hands(iPlayer), False, False)
     ' Tallies every unseen card that could come next for iPlayer.
     Dim oi As New cOddsImproving(iPlayer, _Hands)
 
@@ -199,7 +189,7 @@ Public Class cPokerGuess
 
     ' GetOddsOfBeating counts only strictly better hands, so a tie counts in iPlayer's favour
     ' here.
-    Return 1.0 - CType(_Hands(iOtherPlayer).OddsHaving.GetOddsOfBeating(cphShowing), Single)
+    Return 1.0 - _Hands(iOtherPlayer).OddsHaving.GetOddsOfBeating(cphShowing)
   End Function
 
   ''' <summary>
@@ -219,7 +209,6 @@ Public Class cPokerGuess
       m_CurPlayer = iPlayer
 
       Me.m_ch = m_Hands(iPlayer)
-      Dim cphShowing As cPoker.cPokerHand = cPoker.AnalyzeHand(m_ch, False, False)
 
       ' Each trial card goes into the same slot, just past the cards already dealt.
       Dim iCurCard As Integer = m_ch.CardsDealt
@@ -277,8 +266,7 @@ Public Class cPokerGuess
 
       ' "/" on integers gives a floating result. If no card was tallied, 0/0 gives NaN rather than
       ' throwing.
-      Dim sgRet As Single = iPHC / iPHTotal
-      Return sgRet
+      Return iPHC / iPHTotal
     End Function
   End Class
 
@@ -392,8 +380,7 @@ Public Class cPokerGuess
         iCount += iPHCount(i)
       Next
 
-      Dim sgRet As Single = iCount / iPHTotal
-      Return sgRet
+      Return iCount / iPHTotal
     End Function
   End Class
 End Class

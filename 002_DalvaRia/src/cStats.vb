@@ -97,8 +97,6 @@ Public Class cStats
   End Function
 
   Public Function SetBestHand(ByVal cph As cPoker.cPokerHand, ByVal sWho As String) As Boolean
-    Dim stats As New cPoker.cPokerHand
-
     ' Compared only on category and first rank. The second rank is stored but not used in this
     ' comparison.
     If cph.CompareTo(m_BestHandPH, m_BestHandRanks(0)) > 0 Then

@@ -61,7 +61,6 @@ Public Class cTable
                 m_CashLabels(sender.Index).ForeColor = Color.Black
             End If
         Catch ex As Exception
-            Dim s As Exception = ex
         End Try
     End Sub
 
@@ -500,7 +499,7 @@ Public Class cTable
             ' still in. The rank shown is one more than g_CheckAddToHOF returns, and only ranks up
             ' to 10 count as a Hall of Fame entry.
             If iNumFolded >= m_NumPlayers - 1 AndAlso Not g_Players(0).IsOut Then
-                Dim iRank As Object
+                Dim iRank As Integer
                 iRank = 1 + g_CheckAddToHOF(g_Players(0))
                 Dim msg As String = g_Players(0).Name + " is the winner!" + vbCrLf
                 If iRank <= 10 Then

@@ -192,7 +192,7 @@ Public Class fSignIn
         ' Renaming is a copy and then a delete. The old file is removed only after the new write
         ' reports success. An empty read, or a name another player already has, counts as a
         ' failure, so nothing is written.
-        Dim sOldContents As Object = cFileSystem.ReadAllText(sOldFilename)
+        Dim sOldContents As String = cFileSystem.ReadAllText(sOldFilename)
         Dim ok As Boolean = False
         If (sOldContents <> "") AndAlso Not File.Exists(sNewFilename) Then
             If (cFileSystem.WriteAllText(sNewFilename, sOldContents)) Then

@@ -311,7 +311,6 @@ Module mCommon
         End While
         g_cStats = New cStats
         g_cStats.FromString(sDatas(i))
-        i += 1
         ' The resume name is recorded only after a complete read.
         cRegistry.SaveSetting("DalvaRia", "PrevGameName", g_CurGameName)
     End Sub
@@ -335,7 +334,6 @@ Module mCommon
             i += 1
         End While
         sData = sData & g_cStats.ToString
-        i += 1
         cFileSystem.WriteAllText(sFile, sData)
         cRegistry.SaveSetting("DalvaRia", "PrevGameName", g_CurGameName)
     End Sub
@@ -373,11 +371,9 @@ Module mCommon
         Dim sFoundFile As String
         g_GamesAvailable = New ArrayList
         Dim clsFoundFiles As ArrayList = cFileSystem.GetAllFiles(m_DataFolder, "*" & DATAEXTENSION)
-        Dim p As Integer = 0
         For Each sFoundFile In clsFoundFiles
             ' Names drop the extension, matching g_GetFilenameFromName.
             g_GamesAvailable.Add(IO.Path.GetFileNameWithoutExtension(sFoundFile))
-            p += 1
         Next
     End Sub
 
