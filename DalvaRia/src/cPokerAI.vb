@@ -45,7 +45,6 @@ Public Class cPokerAI
     ''' </summary>
     Public Function ChooseBet(ByVal iPlayer As Integer, ByVal Hands() As cHand, ByVal Bets() As Integer, ByVal iBetIncrement As Integer, ByVal iNumRaises As Integer, ByVal iWhoBetLast As Integer) As Integer
         Dim iTemp As Integer
-        Dim iBetAdjust As Integer
         Dim i As Integer
 
         m_iNumRaises = iNumRaises
@@ -87,7 +86,6 @@ Public Class cPokerAI
         Dim cHand As cHand
         cphHighShowing = Nothing
         cphMeShowing = Nothing
-        Dim iShowingIndex As Integer = 0
         For i = 0 To Hands.Length - 1
             cHand = Hands(i)
 
@@ -116,11 +114,9 @@ Public Class cPokerAI
                 If cphHighShowing Is Nothing Then
                     'First one with showing, store it as the highest showing
                     cphHighShowing = cphNew
-                    iShowingIndex = i
                 ElseIf cphNew.CompareTo(cphHighShowing) > 0 Then
                     'New high showing, store it as the highest showing
                     cphHighShowing = cphNew
-                    iShowingIndex = i
                 End If
             End If
         Next
@@ -175,9 +171,6 @@ Public Class cPokerAI
                 ChooseBet_50()
 
         End Select
-
-        'Adjust bet based on my BluffinessBias
-        iBetAdjust = ((iBet - iBetRequired) * g_Players(iPlayer).BiasOptimism)
 
 
         ' On the last card, when the up cards alone rank as high as the whole hand, opponents
