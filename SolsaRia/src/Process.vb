@@ -10,7 +10,7 @@ Public Class Process
     ''' <summary>
     ''' This is the process ID stored in an IntPtr, not an opened handle, so nothing needs closing.
     ''' </summary>
-    Private handle As IntPtr ' Process ID
+    Private processid As IntPtr
     Private processname As String
     Dim nLastErrorCode As Integer = 0
 
@@ -61,7 +61,7 @@ Public Class Process
 
     '/// Private constructor used internally while building list of running processes
     Private Sub New(ByVal id As IntPtr, ByVal procname As String)
-        handle = id
+        processid = id
         processname = procname
     End Sub
 
@@ -130,8 +130,8 @@ Public Class Process
                 ' because of an error.
                 Do While (ret = 1)
                     q = New cCoreDLLProcess(bytes)
-                    Dim processhandle As IntPtr = New IntPtr(q.PID)
-                    Dim x As Process = New Process(processhandle, q.Name)
+                    Dim processid As IntPtr = New IntPtr(q.PID)
+                    Dim x As Process = New Process(processid, q.Name)
                     list.Add(x)
                     ret = Process.Process32Next(handle, bytes)
                 Loop
@@ -177,7 +177,7 @@ Public Class Process
     ''' Ends the process. On failure LastError holds the error code and False is returned.
     ''' </summary>
     Public Function Kill() As Boolean
-        Dim hProcess As IntPtr = OpenProcess(PROCESS_TERMINATE, False, handle.ToInt32)
+        Dim hProcess As IntPtr = OpenProcess(PROCESS_TERMINATE, False, processid.ToInt32)
         If hProcess = IntPtr.Zero Then
             nLastErrorCode = GetLastError()
             Return False
